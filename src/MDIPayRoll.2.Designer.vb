@@ -1,0 +1,57 @@
+Partial Class MDIPayRoll
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OrganisationInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProcessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SystemSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UtilitiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EmployeesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PersonalDetailsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayrollToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayrollSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneratePayrollToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbLogOff As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DeductionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BanksToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PaymentModesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankBranchesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EmployeesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PayRollToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PAYEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cboYear As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cboMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPrinter As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton10 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton9 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbBankTransfer As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMusterRoll As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton6 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPayrollSummary As System.Windows.Forms.RadioButton
+    Friend WithEvents rbNSSF As System.Windows.Forms.RadioButton
+    Friend WithEvents rbNHIF As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPAYE As System.Windows.Forms.RadioButton
+    Friend WithEvents rbPayslips As System.Windows.Forms.RadioButton
+    Friend WithEvents ImportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangePasswordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BasicInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UsersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UserListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UserGroupsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

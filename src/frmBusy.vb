@@ -1,0 +1,6 @@
+''' <summary>
+''' All behaviour is set in the designer: a borderless, centred window kept off the taskbar.
+''' </summary>
+Public Class frmBusy
+
+End Class

@@ -1,0 +1,281 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDefinedDeductions
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDefinedDeductions))
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.btnAddAllEmployees = New System.Windows.Forms.Button()
+        Me.btnAddEmployee = New System.Windows.Forms.Button()
+        Me.btnDelete = New System.Windows.Forms.Button()
+        Me.btnok = New System.Windows.Forms.Button()
+        Me.btncancel = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.cboDefinedDeductions = New System.Windows.Forms.ComboBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.dgvDefinedDeductions = New System.Windows.Forms.DataGridView()
+        Me.DefinedID = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.EmployeeNo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.EmployeeNames = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Amount = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.IsActive = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.bwLoad = New System.ComponentModel.BackgroundWorker()
+        Me.bwDefinedDeductions = New System.ComponentModel.BackgroundWorker()
+        Me.lblTotal = New System.Windows.Forms.Label()
+        Me.Panel2.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        CType(Me.dgvDefinedDeductions, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.SystemColors.GradientActiveCaption
+        Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel2.Controls.Add(Me.btnAddAllEmployees)
+        Me.Panel2.Controls.Add(Me.btnAddEmployee)
+        Me.Panel2.Controls.Add(Me.btnDelete)
+        Me.Panel2.Controls.Add(Me.btnok)
+        Me.Panel2.Controls.Add(Me.btncancel)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel2.Enabled = False
+        Me.Panel2.Location = New System.Drawing.Point(0, 536)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(584, 40)
+        Me.Panel2.TabIndex = 58
+        '
+        'btnAddAllEmployees
+        '
+        Me.btnAddAllEmployees.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnAddAllEmployees.BackColor = System.Drawing.SystemColors.Control
+        Me.btnAddAllEmployees.Enabled = False
+        Me.btnAddAllEmployees.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnAddAllEmployees.Font = New System.Drawing.Font("Palatino Linotype", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnAddAllEmployees.Location = New System.Drawing.Point(4, 3)
+        Me.btnAddAllEmployees.Name = "btnAddAllEmployees"
+        Me.btnAddAllEmployees.Size = New System.Drawing.Size(119, 32)
+        Me.btnAddAllEmployees.TabIndex = 131
+        Me.btnAddAllEmployees.Text = "Add All Employee"
+        Me.btnAddAllEmployees.UseVisualStyleBackColor = False
+        '
+        'btnAddEmployee
+        '
+        Me.btnAddEmployee.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnAddEmployee.BackColor = System.Drawing.SystemColors.Control
+        Me.btnAddEmployee.Enabled = False
+        Me.btnAddEmployee.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnAddEmployee.Font = New System.Drawing.Font("Palatino Linotype", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnAddEmployee.Location = New System.Drawing.Point(125, 3)
+        Me.btnAddEmployee.Name = "btnAddEmployee"
+        Me.btnAddEmployee.Size = New System.Drawing.Size(119, 32)
+        Me.btnAddEmployee.TabIndex = 130
+        Me.btnAddEmployee.Text = "Add Employee"
+        Me.btnAddEmployee.UseVisualStyleBackColor = False
+        '
+        'btnDelete
+        '
+        Me.btnDelete.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnDelete.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnDelete.Image = CType(resources.GetObject("btnDelete.Image"), System.Drawing.Image)
+        Me.btnDelete.Location = New System.Drawing.Point(419, 3)
+        Me.btnDelete.Margin = New System.Windows.Forms.Padding(4)
+        Me.btnDelete.Name = "btnDelete"
+        Me.btnDelete.Size = New System.Drawing.Size(77, 32)
+        Me.btnDelete.TabIndex = 129
+        Me.btnDelete.UseVisualStyleBackColor = False
+        '
+        'btnok
+        '
+        Me.btnok.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnok.BackColor = System.Drawing.SystemColors.Control
+        Me.btnok.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnok.Font = New System.Drawing.Font("Palatino Linotype", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnok.Location = New System.Drawing.Point(339, 3)
+        Me.btnok.Name = "btnok"
+        Me.btnok.Size = New System.Drawing.Size(77, 32)
+        Me.btnok.TabIndex = 37
+        Me.btnok.Text = "Save"
+        Me.btnok.UseVisualStyleBackColor = False
+        '
+        'btncancel
+        '
+        Me.btncancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btncancel.BackColor = System.Drawing.SystemColors.Control
+        Me.btncancel.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btncancel.Font = New System.Drawing.Font("Palatino Linotype", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btncancel.Location = New System.Drawing.Point(500, 3)
+        Me.btncancel.Name = "btncancel"
+        Me.btncancel.Size = New System.Drawing.Size(77, 32)
+        Me.btncancel.TabIndex = 38
+        Me.btncancel.Text = "Close"
+        Me.btncancel.UseVisualStyleBackColor = False
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.SystemColors.GradientActiveCaption
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.Controls.Add(Me.cboDefinedDeductions)
+        Me.Panel1.Controls.Add(Me.Label9)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(584, 58)
+        Me.Panel1.TabIndex = 130
+        '
+        'cboDefinedDeductions
+        '
+        Me.cboDefinedDeductions.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboDefinedDeductions.Enabled = False
+        Me.cboDefinedDeductions.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cboDefinedDeductions.FormattingEnabled = True
+        Me.cboDefinedDeductions.Location = New System.Drawing.Point(158, 15)
+        Me.cboDefinedDeductions.Name = "cboDefinedDeductions"
+        Me.cboDefinedDeductions.Size = New System.Drawing.Size(420, 26)
+        Me.cboDefinedDeductions.TabIndex = 32
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(5, 20)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(150, 16)
+        Me.Label9.TabIndex = 31
+        Me.Label9.Text = "Select Deduction Name"
+        '
+        'dgvDefinedDeductions
+        '
+        Me.dgvDefinedDeductions.AllowUserToAddRows = False
+        Me.dgvDefinedDeductions.AllowUserToDeleteRows = False
+        Me.dgvDefinedDeductions.AllowUserToOrderColumns = True
+        Me.dgvDefinedDeductions.AllowUserToResizeColumns = False
+        Me.dgvDefinedDeductions.AllowUserToResizeRows = False
+        Me.dgvDefinedDeductions.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgvDefinedDeductions.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgvDefinedDeductions.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DefinedID, Me.EmployeeNo, Me.EmployeeNames, Me.Amount, Me.IsActive})
+        Me.dgvDefinedDeductions.Location = New System.Drawing.Point(0, 60)
+        Me.dgvDefinedDeductions.Name = "dgvDefinedDeductions"
+        Me.dgvDefinedDeductions.RowHeadersVisible = False
+        Me.dgvDefinedDeductions.Size = New System.Drawing.Size(582, 439)
+        Me.dgvDefinedDeductions.TabIndex = 131
+        '
+        'DefinedID
+        '
+        Me.DefinedID.HeaderText = "DefinedID"
+        Me.DefinedID.Name = "DefinedID"
+        Me.DefinedID.ReadOnly = True
+        Me.DefinedID.Visible = False
+        '
+        'EmployeeNo
+        '
+        Me.EmployeeNo.HeaderText = "EmployeeNo"
+        Me.EmployeeNo.Name = "EmployeeNo"
+        Me.EmployeeNo.ReadOnly = True
+        Me.EmployeeNo.Visible = False
+        '
+        'EmployeeNames
+        '
+        Me.EmployeeNames.HeaderText = "Employee Names"
+        Me.EmployeeNames.Name = "EmployeeNames"
+        Me.EmployeeNames.ReadOnly = True
+        Me.EmployeeNames.Width = 400
+        '
+        'Amount
+        '
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle1.NullValue = "0"
+        Me.Amount.DefaultCellStyle = DataGridViewCellStyle1
+        Me.Amount.HeaderText = "Amount"
+        Me.Amount.Name = "Amount"
+        '
+        'IsActive
+        '
+        Me.IsActive.HeaderText = "Active"
+        Me.IsActive.Name = "IsActive"
+        Me.IsActive.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.IsActive.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.IsActive.Width = 50
+        '
+        'bwLoad
+        '
+        Me.bwLoad.WorkerReportsProgress = True
+        Me.bwLoad.WorkerSupportsCancellation = True
+        '
+        'bwDefinedDeductions
+        '
+        Me.bwDefinedDeductions.WorkerReportsProgress = True
+        Me.bwDefinedDeductions.WorkerSupportsCancellation = True
+        '
+        'lblTotal
+        '
+        Me.lblTotal.Location = New System.Drawing.Point(353, 506)
+        Me.lblTotal.Name = "lblTotal"
+        Me.lblTotal.Size = New System.Drawing.Size(224, 23)
+        Me.lblTotal.TabIndex = 132
+        Me.lblTotal.Text = "Label1"
+        Me.lblTotal.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'frmDefinedDeductions
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 18.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(584, 576)
+        Me.Controls.Add(Me.lblTotal)
+        Me.Controls.Add(Me.dgvDefinedDeductions)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Panel2)
+        Me.Font = New System.Drawing.Font("Palatino Linotype", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Margin = New System.Windows.Forms.Padding(4)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmDefinedDeductions"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Employee Defined Deductions"
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        CType(Me.dgvDefinedDeductions, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnok As System.Windows.Forms.Button
+    Friend WithEvents btncancel As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents dgvDefinedDeductions As System.Windows.Forms.DataGridView
+    Friend WithEvents cboDefinedDeductions As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnAddEmployee As System.Windows.Forms.Button
+    Friend WithEvents btnAddAllEmployees As System.Windows.Forms.Button
+    Friend WithEvents bwLoad As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bwDefinedDeductions As System.ComponentModel.BackgroundWorker
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents DefinedID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents EmployeeNo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents EmployeeNames As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Amount As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents IsActive As System.Windows.Forms.DataGridViewCheckBoxColumn
+End Class
