@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 Imports System.IO
-Imports Excel
+Imports Excel = Microsoft.Office.Interop.Excel
 Imports System.Data.SqlClient
 
 ''' <summary>
