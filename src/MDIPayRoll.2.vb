@@ -313,34 +313,256 @@ Partial Public Class MDIPayRoll
         JobTitlesToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub tsbBackupRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsbBackupRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbBackupRestore.Click
         BackupDatabaseToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub DefinedAllowancesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DefinedAllowancesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinedAllowancesToolStripMenuItem.Click
         frmDefinedAllowances.ShowDialog()
     End Sub
 
-    Private Sub DefinedDeductionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DefinedDeductionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinedDeductionsToolStripMenuItem.Click
         frmDefinedDeductions.ShowDialog()
     End Sub
 
-    Private Sub PayHeadsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PayHeadsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PayHeadsToolStripMenuItem.Click, ProcessPayrollToolStripMenuItem.Click
         CloseMyContainers()
         frmProcessPayroll.ShowDialog()
     End Sub
 
-    Private Sub AllowancesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AllowancesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllowancesToolStripMenuItem.Click
         CloseMyContainers()
         frmAllowances.ShowDialog()
     End Sub
 
-    Private Sub PayVariablesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PayVariablesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PayVariablesToolStripMenuItem.Click
         frmPayVariables.ShowDialog()
     End Sub
 
-    Private Sub ManageAbsenteeismToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManageAbsenteeismToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManageAbsenteeismToolStripMenuItem.Click
         frmAbsenteeism.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Fills the report panel's combos the way frmPayrollReports_Load fills its own, and shows the
+    ''' active period. The SMS switch is read from prp_CustomSettings once a company is open.
+    ''' </summary>
+    Private Sub MDIPayRoll_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        GetCurrentPeriodDetails(tslPeriod)
+        IsLoading = True
+        PopulateYears(Me.cboYear, cCurrentYear)
+        PopulateMonths(Me.cboMonth, cCurrentMonth)
+        PopulatePayRollPaymodes(Me.cboPayMode)
+        InstalledPrinters(Me.cboPrinter)
+        IsLoading = False
+        SendSMSNotification = CheckCustomSettingStatus("SendSMSNotification") > 0
+    End Sub
+
+    ''' <summary>
+    ''' Dialogs such as Close Month change the active period, so the label is read again whenever
+    ''' the window comes back to the front.
+    ''' </summary>
+    Private Sub MDIPayRoll_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        GetCurrentPeriodDetails(tslPeriod)
+    End Sub
+
+    ''' <summary>
+    ''' Closing the main window logs the user off. Backup and Restore closes it with RestoreBD set,
+    ''' and then the backup form opens instead of the company screen.
+    ''' </summary>
+    Private Sub MDIPayRoll_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        LoggedIn(username, "Logout")
+        If ModConfigureDB.RestoreBD Then
+            ModConfigureDB.RestoreBD = False
+            frmBackandRestore.Show()
+        Else
+            frmSelectCompany.Show()
+        End If
+    End Sub
+
+    Private Sub tsbLogOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLogOff.Click
+        Me.Close()
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        LoggedIn(username, "Logout")
+        End
+    End Sub
+
+    ''' <summary>
+    ''' Shows the report panel with the viewer embedded on its right, as frmPayrollReports does.
+    ''' </summary>
+    Private Sub ReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportsToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        Me.SplitContainer1.Visible = True
+        FrmReportViewer.TopLevel = False
+        FrmReportViewer.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+        FrmReportViewer.Dock = DockStyle.Fill
+        Me.SplitContainer1.Panel2.Controls.Add(FrmReportViewer)
+    End Sub
+
+    ''' <summary>
+    ''' The report dispatch of frmPayrollReports.btnPreview_Click, for the reports this panel offers.
+    ''' </summary>
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
+        Try
+            If Me.cboMonth.SelectedValue > 0 And Me.cboYear.SelectedValue > 0 Then
+                Dim PayrollID As Integer = GetPayrollID(Me.cboMonth.SelectedValue, Me.cboYear.SelectedValue)
+                Dim UnitID As Integer = 0
+                If Not Me.chkAll.Checked And Me.cboSearchValue.SelectedValue IsNot Nothing Then
+                    UnitID = Me.cboSearchValue.SelectedValue
+                End If
+                Select Case TypeofReport
+                    Case "rbPayslips"
+                        PreviewInlinePayrollReport(GetValueID("prp_employees", "EmployeeNo", "Id", Me.cboSearchValue.Text), PayrollID, "PayRoll\Payslips", Me.cboPrinter.Text)
+                    Case "rbPAYE"
+                        PreviewInlinePayrollReport1(PayrollID, "PayRoll\PAYE", Me.cboPrinter.Text, 0)
+                    Case "rbNHIF"
+                        PreviewInlinePayrollReport2(PayrollID, "PayRoll\NHIF", "NHIFText", "NHIF", Me.cboPrinter.Text)
+                    Case "rbNSSF"
+                        PreviewInlinePayrollReport2(PayrollID, "PayRoll\NSSF", "NSSFText", "NSSF", Me.cboPrinter.Text)
+                    Case "rbPayrollSummary"
+                        PreviewInlinePayrollReport3(PayrollID, "PayRoll\PayRollSummary", "UnitId", UnitID, Me.cboPrinter.Text)
+                    Case "rbMusterRoll"
+                        PreviewInlinePayrollReport3B(PayrollID, "PayRoll\MusterRollb", "UnitId", UnitID, Me.cboPrinter.Text)
+                    Case "rbBankTransfer"
+                        CheckEmptycboField(Me.cboPayMode, ErrorPayErr, "Select Payment Mode")
+                        If Not HasErrors Then
+                            PreviewInlinePayrollReport1(PayrollID, "PayRoll\BankTransferb", Me.cboPrinter.Text, Me.cboPayMode.SelectedValue)
+                        End If
+                    Case Else
+                        MsgBox("You have not selected any option", MsgBoxStyle.Exclamation, "PayRoll Reports")
+                End Select
+                FrmReportViewer.Show()
+            Else
+                MsgBox("Select Payroll Period", MsgBoxStyle.Critical, "Payroll Period")
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        CloseMyContainers()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the employee selection, disposes the embedded viewer and hides the report panel, as
+    ''' frmPayrollReports.CloseMyContainers does, before a dialog opens over the main window.
+    ''' </summary>
+    Sub CloseMyContainers()
+        CurrentEmployeeID = 0
+        Me.cboSearchValue.DataSource = Nothing
+        Me.cboSearchValue.Enabled = False
+        FrmReportViewer.Dispose()
+        FrmReportViewer.Close()
+        Me.SplitContainer1.Visible = False
+    End Sub
+
+    Private Sub BasicInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BasicInfoToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmCompany.ShowDialog()
+    End Sub
+
+    Private Sub DeductionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeductionsToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmDeductions.ShowDialog()
+    End Sub
+
+    Private Sub GeneratePayrollToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneratePayrollToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmGeneratePayroll.ShowDialog()
+    End Sub
+
+    Private Sub BanksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BanksToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmBanks.ShowDialog()
+    End Sub
+
+    Private Sub BankBranchesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BankBranchesToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmBankBranches.ShowDialog()
+    End Sub
+
+    Private Sub PaymentModesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PaymentModesToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmPayModes.ShowDialog()
+    End Sub
+
+    Private Sub PersonalDetailsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PersonalDetailsToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmEmployees.ShowDialog()
+    End Sub
+
+    Private Sub EmployeesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmployeesToolStripMenuItem1.Click
+        ' The list is loaded on this thread into a form that is not shown, then exported as
+        ' Manage Employees exports it.
+        Dim Employees As New frmManageEmployees
+        Employees.LoadEmployees(Employees.dgvEmployees, 0)
+        ExportToExcel("EMPLOYEES", Employees.dgvEmployees, Employees.SaveFileDialog1, cCurrentMonth, cCurrentYear, 2, Employees.dgvEmployees.Columns.Count - 1)
+    End Sub
+
+    Private Sub ImportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmImports.ShowDialog()
+    End Sub
+
+    Private Sub ChangePasswordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordToolStripMenuItem.Click
+        frmsetpassword1.setpass = ""
+        frmsetpassword1.ShowDialog()
+    End Sub
+
+    Private Sub UserListToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserListToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmListUsers.ShowDialog()
+    End Sub
+
+    Private Sub UserGroupsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserGroupsToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmUserGroups.ShowDialog()
+    End Sub
+
+    Private Sub UserRightsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserRightsToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmSetAccessLevel.ShowDialog()
+    End Sub
+
+    Private Sub LoggedUsersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoggedUsersToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmLoggedUsers.ShowDialog()
+    End Sub
+
+    Private Sub CleanDatabaseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CleanDatabaseToolStripMenuItem.Click
+        For Each Child As Form In Me.MdiChildren
+            Child.Close()
+        Next
+        frmCleanDatabase.ShowDialog()
     End Sub
 
 End Class

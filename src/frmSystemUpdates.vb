@@ -49,8 +49,8 @@ Public Class frmSystemUpdates
         Dim StringEnd As Long
         Dim CurrentPosition As Long
         Dim TextStart As Long
-        Dim iEnd As Long
-        Dim jEnd As Long
+        Dim iEnd As Integer
+        Dim jEnd As Integer
 
         'Save Cursor Beginning Position
         On Error Resume Next
