@@ -1,0 +1,62 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Brings the program to where a job starts: the company database built by the program's own first
+''' start (once per test run), then the company chosen and the user logged in to the main window.
+''' </summary>
+Public Module Start
+    Public CreationLog As String
+
+    ''' <summary>
+    ''' Drops the company database, then runs the program's start-up event, which finds it missing
+    ''' and opens frmCreateDatabase: the box is ticked and Create clicked, as a user would.
+    ''' </summary>
+    Public Sub CreateDatabase()
+        Using master As New SqlConnection("Data Source=(local);Initial Catalog=master;Integrated Security=True;Pooling=False")
+            master.Open()
+            Call New SqlCommand("IF EXISTS (SELECT name FROM sysdatabases WHERE name='IxdeNor') DROP DATABASE IxdeNor", master).ExecuteNonQuery()
+        End Using
+        Ui.Do(Sub()
+                  Dim startup = GetType(IxdeNor.My.MyApplication).GetMethod("MyApplication_Startup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                  startup.Invoke(New IxdeNor.My.MyApplication(), {Nothing, Nothing})
+              End Sub,
+              dialog:=Sub(f)
+                          Dim create = DirectCast(f, frmCreateDatabase)
+                          create.chkCreateDatabase.Checked = True
+                          create.btnCreate.PerformClick()
+                          Ui.WaitUntil(Function() create.Panel2.Enabled, 300)
+                          CreationLog = create.rtbLog.Text
+                          create.Close()
+                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Company screen, OK, then the login: returns with the main window shown.
+    ''' </summary>
+    Public Sub Login(Optional user As String = "admin", Optional password As String = "admin")
+        If CreationLog Is Nothing Then CreateDatabase()
+        Ui.Do(Sub()
+                  Forms.frmSelectCompany.Show()
+                  Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
+                  Forms.frmSelectCompany.btnSelect.PerformClick()
+                  Forms.frmLogin.UsernameTextBox.Text = user
+                  Forms.frmLogin.PasswordTextBox.Text = password
+                  Forms.frmLogin.OK.PerformClick()
+              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs one statement against the company database, for a test to read back what a job stored.
+    ''' </summary>
+    Public Function Query(sql As String, ParamArray values() As Object) As DataTable
+        Dim table As New DataTable
+        Using db As New SqlConnection(ModConnect.DbConnString)
+            Dim cmd As New SqlCommand(sql, db)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Call New SqlDataAdapter(cmd).Fill(table)
+        End Using
+        Return table
+    End Function
+End Module

@@ -1,0 +1,78 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program's forms live on one thread of their own, as in the program, where VB keeps the
+''' default form instances per thread. Tests run their steps there through Ui.Do. Each message box
+''' the steps raise is answered and its text recorded in Messages; every other modal dialog is
+''' handed to the test's dialog step, or closed when there is none.
+''' </summary>
+Public Module Ui
+    Public ReadOnly Messages As New List(Of String)
+    Private Host As Control
+    Private Answer As MsgBoxResult
+    Private Dialog As Action(Of Form)
+    Private ReadOnly Handled As New HashSet(Of Form)
+
+    ''' <summary>
+    ''' The program's default form instances (its My.Forms), on the thread the steps run on.
+    ''' </summary>
+    Friend ReadOnly Property Forms As IxdeNor.My.MyProject.MyForms
+        Get
+            Return IxdeNor.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public Sub [Do](steps As Action, Optional answer As MsgBoxResult = MsgBoxResult.Ok, Optional dialog As Action(Of Form) = Nothing)
+        If Host Is Nothing Then
+            Dim ready As New ManualResetEvent(False)
+            Dim uiThread As New Thread(Sub()
+                                           Host = New Control()
+                                           Host.CreateControl()
+                                           Dim timer As New Windows.Forms.Timer With {.Interval = 100}
+                                           AddHandler timer.Tick, AddressOf CloseModals
+                                           timer.Start()
+                                           ready.Set()
+                                           Application.Run()
+                                       End Sub)
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.IsBackground = True
+            uiThread.Start()
+            ready.WaitOne()
+        End If
+        Messages.Clear()
+        Ui.Answer = answer
+        Ui.Dialog = dialog
+        Host.Invoke(steps)
+    End Sub
+
+    ''' <summary>
+    ''' Lets the forms run (workers, timers) until done is true or the seconds are up.
+    ''' </summary>
+    Public Function WaitUntil(done As Func(Of Boolean), Optional seconds As Integer = 60) As Boolean
+        Dim limit = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > limit
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+        Return done()
+    End Function
+
+    Private Sub CloseModals(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Handled.Contains(f) Then Continue For
+            Handled.Add(f)
+            Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            If text IsNot Nothing Then
+                Messages.Add(CStr(text.GetValue(f)))
+                f.DialogResult = CType(Answer, DialogResult)
+            ElseIf Dialog IsNot Nothing Then
+                f.BeginInvoke(Dialog, f)
+            Else
+                f.Close()
+            End If
+        Next
+    End Sub
+End Module
