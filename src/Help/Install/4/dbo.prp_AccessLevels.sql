@@ -1,0 +1,11 @@
+-- Full rights on every module for the administrators' group.
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 1, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 2, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 3, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 4, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 5, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 6, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 7, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 8, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 9, 1, 1, 1, 1, 1)
+INSERT INTO dbo.prp_AccessLevels (GroupID, ModuleID, cView, cRead, cWrite, cEdit, cDelete) VALUES (1, 10, 1, 1, 1, 1, 1)

@@ -1,0 +1,11 @@
+-- One head-office branch per seeded bank (BankID 1-10 in prp_Banks order); add the real branches.
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (1, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (2, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (3, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (4, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (5, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (6, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (7, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (8, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (9, 'Head Office', '000')
+INSERT INTO dbo.prp_BankBranches (BankID, BranchName, BranchCode) VALUES (10, 'Head Office', '000')

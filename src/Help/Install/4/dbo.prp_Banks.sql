@@ -1,0 +1,11 @@
+-- Banks with their two-digit bank codes; each has one branch in prp_BankBranches.
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Kenya Commercial Bank', 'Head Office', '01', 'KCB', 1, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Standard Chartered Bank Kenya', 'Head Office', '02', 'SCB', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Absa Bank Kenya', 'Head Office', '03', 'ABSA', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Co-operative Bank of Kenya', 'Head Office', '11', 'COOP', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('National Bank of Kenya', 'Head Office', '12', 'NBK', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Stanbic Bank Kenya', 'Head Office', '31', 'STANBIC', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('I&M Bank', 'Head Office', '57', 'I&M', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Diamond Trust Bank', 'Head Office', '63', 'DTB', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Equity Bank', 'Head Office', '68', 'EQUITY', 0, 1, 1)
+INSERT INTO dbo.prp_Banks (BankName, Branch, BankCode, ShortName, IsDefault, IsActive, TotalBranches) VALUES ('Family Bank', 'Head Office', '70', 'FAMILY', 0, 1, 1)

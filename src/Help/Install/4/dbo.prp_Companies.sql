@@ -1,0 +1,2 @@
+-- The company opened from companies.xml: CompanyCode is the company Id there (1).
+INSERT INTO dbo.prp_Companies (CompanyCode, CompanyName, Description, Address, Tel, Mobile, Email, Box, Code, County, PINNO, VATNO, Website, Country, CurrencyID, PrinterName, ComLink, IsActive) VALUES ('1', 'Sample Company Ltd', 'Payroll', 'Nairobi', '', '', '', '', '00100', 'Nairobi', '', '', '', 'Kenya', 1, '', 0, 1)

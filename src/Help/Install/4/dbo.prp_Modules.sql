@@ -1,0 +1,11 @@
+-- Modules (the main menus) that rights are set for; ModuleID 1-10 in this order.
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('File', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Organisation Info', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Employees', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Payroll Settings', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Payroll', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Periods', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Reports', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Users', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Utilities', 1)
+INSERT INTO dbo.prp_Modules (ModuleName, IsActive) VALUES ('Database', 1)

@@ -1,0 +1,13 @@
+-- Calendar months.
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (1, 'Jan', 'January')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (2, 'Feb', 'February')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (3, 'Mar', 'March')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (4, 'Apr', 'April')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (5, 'May', 'May')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (6, 'Jun', 'June')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (7, 'Jul', 'July')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (8, 'Aug', 'August')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (9, 'Sep', 'September')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (10, 'Oct', 'October')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (11, 'Nov', 'November')
+INSERT INTO dbo.prp_Months (MonthID, ShortName, LongName) VALUES (12, 'Dec', 'December')
