@@ -13,7 +13,7 @@ Public Class LoginTests
 
     <Fact>
     Public Sub TheCompanyScreenListsTheCompaniesAndOkOpensTheLogin()
-        If Start.CreationLog Is Nothing Then Start.CreateDatabase()
+        Start.Database()
         Ui.Do(Sub()
                   Forms.frmSelectCompany.Show()
                   Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
@@ -29,17 +29,16 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub ACompanyThatIsNotInTheDatabaseIsNotOpened()
-        If Start.CreationLog Is Nothing Then Start.CreateDatabase()
-        Dim file = IO.Path.Combine(ModConnect.App_Path(), "other-companies.xml")
-        IO.File.WriteAllText(file, IO.File.ReadAllText(ModConnect.App_Path() & "companies.xml").Replace("Id=""1""", "Id=""9"""))
+    Public Sub ACompanyIdThatIsNotInTheFileIsNotOpened()
+        Start.Database()
+        IO.File.WriteAllText(ModConnect.App_Path() & "other-companies.xml",
+                             IO.File.ReadAllText(ModConnect.App_Path() & "companies.xml").Replace("Id=""1""", "Id=""9"""))
         Ui.Do(Sub()
                   Forms.frmSelectCompany.Show()
                   Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
                   ModConfigureDB.CompanyFileName = "other-companies.xml"
-                  Forms.frmSelectCompany.ListBox1.DataSource = New List(Of Object) From {New With {.Id = 9, .Name = "Other"}}
-                  Forms.frmSelectCompany.ListBox1.ValueMember = "Id"
-                  ModConnect.CurrentCompanyID = 0
+                  Forms.frmSelectCompany.btnRefresh.PerformClick()
+                  Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
                   Forms.frmSelectCompany.btnSelect.PerformClick()
                   ModConfigureDB.CompanyFileName = "companies.xml"
                   Assert.Contains("Select a Company to Open", Ui.Messages)
@@ -49,8 +48,9 @@ Public Class LoginTests
 
     <Fact>
     Public Sub LoginOpensTheMainWindowAndLogOffReturnsToTheCompanies()
-        Start.Login()
+        Start.Database()
         Ui.Do(Sub()
+                  Start.Login()
                   Assert.True(Forms.MDIPayRoll.Visible)
                   Assert.True(Forms.MDIPayRoll.MenuStrip1.Enabled)
                   Assert.Equal("admin", ModConnect.username)
@@ -65,8 +65,9 @@ Public Class LoginTests
 
     <Fact>
     Public Sub AWrongPasswordIsRefused()
-        Start.Login("admin", "wrong")
+        Start.Database()
         Ui.Do(Sub()
+                  Start.Login("admin", "wrong")
                   Assert.Contains("Invalid User Name or Password", Ui.Messages)
                   Assert.False(Forms.MDIPayRoll.Visible)
                   Forms.frmLogin.Close()

@@ -8,6 +8,13 @@ Public Module Start
     Public CreationLog As String
 
     ''' <summary>
+    ''' Tests that need the company database call this first: it is built once per test run.
+    ''' </summary>
+    Public Sub Database()
+        If CreationLog Is Nothing Then CreateDatabase()
+    End Sub
+
+    ''' <summary>
     ''' Drops the company database, then runs the program's start-up event, which finds it missing
     ''' and opens frmCreateDatabase: the box is ticked and Create clicked, as a user would.
     ''' </summary>
@@ -31,18 +38,16 @@ Public Module Start
     End Sub
 
     ''' <summary>
-    ''' Company screen, OK, then the login: returns with the main window shown.
+    ''' Company screen, OK, then the login: the main window opens when the password is right.
+    ''' Runs inside Ui.Do.
     ''' </summary>
     Public Sub Login(Optional user As String = "admin", Optional password As String = "admin")
-        If CreationLog Is Nothing Then CreateDatabase()
-        Ui.Do(Sub()
-                  Forms.frmSelectCompany.Show()
-                  Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
-                  Forms.frmSelectCompany.btnSelect.PerformClick()
-                  Forms.frmLogin.UsernameTextBox.Text = user
-                  Forms.frmLogin.PasswordTextBox.Text = password
-                  Forms.frmLogin.OK.PerformClick()
-              End Sub)
+        Forms.frmSelectCompany.Show()
+        Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
+        Forms.frmSelectCompany.btnSelect.PerformClick()
+        Forms.frmLogin.UsernameTextBox.Text = user
+        Forms.frmLogin.PasswordTextBox.Text = password
+        Forms.frmLogin.OK.PerformClick()
     End Sub
 
     ''' <summary>

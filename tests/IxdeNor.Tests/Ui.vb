@@ -27,6 +27,10 @@ Public Module Ui
 
     Public Sub [Do](steps As Action, Optional answer As MsgBoxResult = MsgBoxResult.Ok, Optional dialog As Action(Of Form) = Nothing)
         If Host Is Nothing Then
+            ' The program finds its files by appending names to its base folder, which the test
+            ' host gives without the closing separator the program's own start gives.
+            Dim setup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(AppDomain.CurrentDomain)
+            setup.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
             Dim ready As New ManualResetEvent(False)
             Dim uiThread As New Thread(Sub()
                                            Host = New Control()
