@@ -140,7 +140,9 @@ Partial Public Class MDIPayRoll
     End Sub
 
     Private Sub tsbLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbLogin.Click
-        frmSelectCompany.ShowDialog()
+        ' Shown modeless: under Mono a form that was shown before comes back disabled from
+        ' ShowDialog, so OK could not be clicked. The login hides it again.
+        frmSelectCompany.Show()
     End Sub
 
     Private Sub btnSendEmails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendEmails.Click

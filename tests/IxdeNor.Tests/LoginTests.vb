@@ -87,4 +87,20 @@ Public Class LoginTests
               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TheLoginButtonOpensTheCompanyScreenForAnotherLogin()
+        Start.Database()
+        Ui.Do(Sub()
+                  Start.Login()
+                  ModConnect.username = ""
+                  Forms.MDIPayRoll.tsbLogin.PerformClick()
+                  Assert.True(Forms.frmSelectCompany.Visible And Forms.frmSelectCompany.Enabled)
+                  Start.Login()
+                  Assert.Equal("admin", ModConnect.username)
+                  Assert.False(Forms.frmSelectCompany.Visible)
+                  Assert.True(Forms.MDIPayRoll.Visible)
+                  Forms.MDIPayRoll.Close()
+              End Sub)
+    End Sub
+
 End Class
