@@ -12,6 +12,7 @@ Imports System.Threading
 Public Module Ui
     Public ReadOnly Messages As New List(Of String)
     Private Host As Control
+    Private Stuck As Boolean
     Private Answer As MsgBoxResult
     Private Dialog As Action(Of Form)
     Private ReadOnly Handled As New HashSet(Of Form)
@@ -33,6 +34,8 @@ Public Module Ui
             setup.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
             Dim ready As New ManualResetEvent(False)
             Dim uiThread As New Thread(Sub()
+                                           ' An error the program leaves unhandled is recorded, not shown.
+                                           AddHandler Application.ThreadException, Sub(o, e) Messages.Add(e.Exception.ToString())
                                            Host = New Control()
                                            Host.CreateControl()
                                            Dim timer As New Windows.Forms.Timer With {.Interval = 100}
@@ -49,7 +52,15 @@ Public Module Ui
         Messages.Clear()
         Ui.Answer = answer
         Ui.Dialog = dialog
-        Host.Invoke(steps)
+        ' A window left open that nothing closes would hold the thread for good: the test then
+        ' fails after three minutes, and so does every later one at once.
+        If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
+        Dim run = Host.BeginInvoke(steps)
+        If Not run.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(3)) Then
+            Stuck = True
+            Throw New TimeoutException("the steps did not finish: " & String.Join(" | ", Messages))
+        End If
+        Host.EndInvoke(run)
     End Sub
 
     ''' <summary>
