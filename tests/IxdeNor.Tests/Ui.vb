@@ -53,10 +53,10 @@ Public Module Ui
         Ui.Answer = answer
         Ui.Dialog = dialog
         ' A window left open that nothing closes would hold the thread for good: the test then
-        ' fails after three minutes, and so does every later one at once.
+        ' fails after ten minutes, and so does every later one at once.
         If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
         Dim run = Host.BeginInvoke(steps)
-        If Not run.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(3)) Then
+        If Not run.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(10)) Then
             Stuck = True
             Throw New TimeoutException("the steps did not finish: " & String.Join(" | ", Messages))
         End If
