@@ -65,6 +65,7 @@ Public Module Ui
     End Function
 
     Private Sub CloseModals(sender As Object, e As EventArgs)
+        Handled.RemoveWhere(Function(f) Not f.Visible)   ' a dialog shown again is handed on again
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             Handled.Add(f)
