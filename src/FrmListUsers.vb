@@ -154,7 +154,8 @@ Public Class frmListUsers
             txtUserName.Text = ListView1.SelectedItems(0).SubItems(0).Text
             txtSurname.Text = ListView1.SelectedItems(0).SubItems(1).Text
             txtOtherNames.Text = ListView1.SelectedItems(0).SubItems(2).Text
-            cboUserGroup.SelectedValue = ListView1.SelectedItems(0).SubItems(5).Text
+            ' The group ids in the list are numbers; Mono matches the value only when it has their type.
+            cboUserGroup.SelectedValue = CInt(ListView1.SelectedItems(0).SubItems(5).Text)
             If ListView1.SelectedItems(0).SubItems(3).Text = "Yes" Then
                 chkenabled.Checked = True
             Else
