@@ -417,7 +417,6 @@ Partial Class MDIPayRoll
         Me.UserRightsToolStripMenuItem.Name = "UserRightsToolStripMenuItem"
         Me.UserRightsToolStripMenuItem.Size = New System.Drawing.Size(138, 22)
         Me.UserRightsToolStripMenuItem.Text = "User Rights"
-        Me.UserRightsToolStripMenuItem.Visible = False
         '
         'UtilitiesToolStripMenuItem
         '
