@@ -87,7 +87,7 @@ Public Class frmLoanDetails
             cmd.Connection = Conn()
             cmd.Parameters.AddWithValue("@EmpID", EmpNum)
             dr = cmd.ExecuteReader
-            If ModConnect.dr.HasRows Then
+            If dr.HasRows Then
                 While dr.Read()
                     ' EmpIDs is set only when the employee is found; otherwise the form is cleared
                     ' and OK is disabled.
@@ -117,7 +117,7 @@ Public Class frmLoanDetails
         dr = cmd.ExecuteReader
         ListCount = 0
         Try
-            If ModConnect.dr.HasRows Then
+            If dr.HasRows Then
                 While dr.Read()
                     EmpIDs = CInt(dr("Id").ToString())
                     txtEmpNo.Text = dr("EmployeeNo").ToString()
@@ -125,10 +125,10 @@ Public Class frmLoanDetails
 
                     txtTotalAmt.Text = dr("LoanAmt").ToString()
 
-                    cboMonths.SelectedValue = dr("StartMonth").ToString()
+                    cboMonths.SelectedValue = dr("StartMonth")
                     txtYear.Text = dr("StartYear").ToString()
 
-                    cboLoanItem.SelectedValue = dr("LoanItemNo").ToString()
+                    cboLoanItem.SelectedValue = dr("LoanItemNo")
 
                     txtMonthlyAmt.Text = dr("MonthlyAmt").ToString()
 
@@ -483,7 +483,7 @@ Public Class frmLoanDetails
         cmd.Parameters.AddWithValue("@DeductAmts", DeductAmts)
         Try
             dr = cmd.ExecuteReader
-            If ModConnect.dr.HasRows Then
+            If dr.HasRows Then
                 While dr.Read()
                     dd = CDec(dr(0).ToString())
                 End While
@@ -511,7 +511,7 @@ Public Class frmLoanDetails
         cmd.Parameters.AddWithValue("@EMPNO", EmpNum)
         Try
             dr = cmd.ExecuteReader
-            If ModConnect.dr.HasRows Then
+            If dr.HasRows Then
                 While dr.Read()
                     count += 1
                     Dim k As Integer = dgv.Rows.Add

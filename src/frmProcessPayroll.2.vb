@@ -527,9 +527,9 @@ Partial Public Class frmProcessPayroll
         If EmpID > 0 Then
             SavecEmployeeDeductions(EmpID, CInt(row.Cells(0).Value), CStr(row.Cells(2).Value), CDbl(row.Cells(3).Value))
 
-            ' Only rows whose IsLoan cell equals 1 touch the loan balance. LoadMonthlyDeductsB is
-            ' the only loader here that fills that cell. Rows from the other loaders leave it
-            ' empty, so they never reach UpdateMonthlyLoanAmt.
+            ' Only rows whose IsLoan cell equals 1 touch the loan balance. LoadMonthlyDeductsB and
+            ' Reload Loan (LoadLoanRepaymentNew) fill that cell. Rows from the other loaders leave
+            ' it empty, so they never reach UpdateMonthlyLoanAmt.
             If row.Cells("IsLoan").Value = 1 Then
                 UpdateMonthlyLoanAmt(EmpID, CInt(row.Cells(0).Value), CStr(row.Cells(2).Value), CDbl(row.Cells(3).Value))
             End If

@@ -550,6 +550,7 @@ Partial Public Class frmProcessPayroll
                     dgvNonStatutoryDeducts.Rows(n).Cells("DeductTypeName").Value = "Non-Statutory"
                     dgvNonStatutoryDeducts.Rows(n).Cells("DeductionName").Value = dr2("LoanItemName").ToString
                     dgvNonStatutoryDeducts.Rows(n).Cells("DeductAmount").Value = MonthlyRepayment
+                    dgvNonStatutoryDeducts.Rows(n).Cells("IsLoan").Value = 1
                     If dr2("IsPreTax").ToString() = 0 Then
                         dgvNonStatutoryDeducts.Rows(n).Cells("IsPreTax").Value = False
 

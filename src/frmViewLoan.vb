@@ -57,9 +57,9 @@ Public Class frmViewLoan
                     txtEmpName.Text = DR("Names").ToString
                     txtTotalAmt.Text = FormatNumber(DR("LoanAmt").ToString, 2)
                     txtMonthlyAmt.Text = FormatNumber(DR("MonthlyAmt").ToString, 2)
-                    cboMonths.SelectedValue = DR("StartMonth").ToString
+                    cboMonths.SelectedValue = DR("StartMonth")
                     txtYear.Text = DR("StartYear").ToString
-                    cboLoanItem.SelectedValue = DR("LoanItemNo").ToString
+                    cboLoanItem.SelectedValue = DR("LoanItemNo")
                     txtAmountPaid.Text = FormatNumber(DR("AmtPaid").ToString, 2)
                     txtBalance.Text = FormatNumber(DR("LoanBalance").ToString, 2)
                     LoanDate = DR("LoanDate").ToString
