@@ -277,12 +277,14 @@ Public Class LoansTests
     End Sub
 
     <Fact>
-    Public Sub APostedLoansMonthlyAmountIsDeductedOnThePayslipAndTheBalanceFalls()
+    Public Sub APostedLoansMonthlyAmountIsDeductedOnThePayslipAndItsBalanceFalls()
         Start.Database()
-        Dim loanNo As Integer, deducts As String = Nothing
+        Dim loanNo, newer As Integer, deducts As String = Nothing
         Ui.Do(Sub()
                   Start.Login()
-                  loanNo = Loan(Employee("LN-601", "Kiptoo", "Daniel"), 1200, 400, 1)
+                  Dim id = Employee("LN-601", "Kiptoo", "Daniel")
+                  loanNo = Loan(id, 1200, 400, 1)
+                  newer = Loan(id, 500, 100, 0)
                   Forms.MDIPayRoll.tsbPayheads.PerformClick()
               End Sub, answer:=MsgBoxResult.Yes,
               dialog:=Guard(Sub(f)
@@ -291,18 +293,19 @@ Public Class LoansTests
                                 p.btnSearch.PerformClick()
                                 p.txtLoadLoan.PerformClick()
                                 deducts = String.Join(";", p.dgvNonStatutoryDeducts.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("DeductID").Value IsNot Nothing).Select(Function(r) $"{r.Cells("DeductionName").Value}={r.Cells("DeductAmount").Value}"))
-                                p.txtOvertime.Text = "0"
+                                p.txtOvertime.Text = "0" ' other income, typed by the user
                                 p.btnSave.PerformClick()
                                 p.Close()
                             End Sub))
         Check()
         Assert.Equal("Company Loan=400", deducts)
         Assert.Contains("Record Saved Successfully", Ui.Messages)
-        Assert.Equal("400.00", Start.Query("SELECT AmtPaid FROM prp_LoanScheduleDetails WHERE ScheduleNo=@p0 AND PayMonth=12 AND PayYear=2026", loanNo).Rows(0)(0).ToString())
+        Dim paid = Start.Query("SELECT ScheduleNo, AmtPaid FROM prp_LoanScheduleDetails WHERE ScheduleNo IN (@p0, @p1) AND PayMonth=12 AND PayYear=2026", loanNo, newer)
+        Assert.Equal($"{loanNo} 400.00", String.Join(" ", paid.Rows.Cast(Of DataRow).Single().ItemArray))
         Ui.Do(Sub()
                   Forms.MDIPayRoll.LoanManagerToolStripMenuItem.PerformClick()
                   SelectLoan("Kiptoo")
-                  Assert.Equal("800.00", Forms.frmManageLoans.dgvLoanSchedules.Rows(0).Cells("LoanBalance").Value)
+                  Assert.Equal({"500.00", "800.00"}, Forms.frmManageLoans.dgvLoanSchedules.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("LoanBalance").Value)))
                   Forms.MDIPayRoll.Close()
               End Sub)
     End Sub
