@@ -127,6 +127,7 @@ Public Class LoansTests
         Assert.Contains("Kamau John", content)
         Assert.Contains("1,500.00", content)
         Assert.Contains("Loan Balance", content)
+        IO.File.Delete(file)
         Ui.Do(Sub() Forms.MDIPayRoll.Close())
     End Sub
 
@@ -259,18 +260,19 @@ Public Class LoansTests
                                 Dim v = DirectCast(f, frmViewLoan)
                                 shown = String.Join(" ", v.txtEmpNo.Text, v.txtEmpName.Text, v.cboLoanItem.Text, v.cboMonths.Text, v.txtYear.Text, v.txtTotalAmt.Text, v.txtMonthlyAmt.Text, v.txtAmountPaid.Text, v.txtBalance.Text, v.llSendSMS.Enabled)
                                 payments = String.Join(" ", v.lstPayments.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text))
+                                Dim smsOn = ModSMS.SendSMSNotification
                                 ModSMS.SendSMSNotification = False
                                 ClickLink(v.llSendSMS)
                                 ModSMS.SendSMSNotification = True
                                 ClickLink(v.llSendSMS)
-                                ModSMS.SendSMSNotification = False
+                                ModSMS.SendSMSNotification = smsOn
                                 v.btncancel.PerformClick()
                             End Sub))
         Check()
         Assert.Equal("LN-501 Njoroge Alice Company Loan Dec 2026 3,000.00 1,000.00 1,000.00 2,000.00 True", shown)
         Assert.Equal("December 2026 1000.00 1000.00", payments)
         Assert.Equal({"SMS Module not Activated", "Message Sent successfully"}, Ui.Messages)
-        Dim sms = Start.Query("SELECT smsDest, smsContent, ResponseID FROM prp_bulksms WHERE ContactID=@p0", empId.ToString()).Rows(0)
+        Dim sms = Start.Query("SELECT smsDest, smsContent FROM prp_bulksms WHERE ContactID=@p0", empId.ToString()).Rows(0)
         Assert.Equal("0722000111", sms(0))
         Assert.Equal("Dear Njoroge Alice, Your Loan Total is 3,000.00, Amount Paid is 1,000.00, Loan Balance is 2,000.00", sms(1))
         Ui.Do(Sub() Forms.MDIPayRoll.Close())
