@@ -76,14 +76,13 @@ Public Module Ui
     End Function
 
     Private Sub CloseModals(sender As Object, e As EventArgs)
-        Handled.RemoveWhere(Function(f) Not f.Visible)   ' a dialog shown again is handed on again
+        ' A dialog closed is hidden, not disposed: shown again, it is handled again.
+        Handled.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             ' Only once shown: a Load that calls DoEvents lets this timer tick before then.
             If Not CBool(GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)) Then Continue For
             Handled.Add(f)
-            ' A dialog closed is hidden, not disposed: shown again, it is handled again.
-            AddHandler f.FormClosed, Sub() Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
