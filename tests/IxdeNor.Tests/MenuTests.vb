@@ -34,7 +34,7 @@ Public Class MenuTests
                       target.Key.PerformClick()
                       Dim child = If(mdi.ActiveMdiChild, Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = target.Value AndAlso f.Visible))
                       If child IsNot Nothing Then
-                          opened = child.Name
+                          opened = child.GetType().Name
                           child.Close()
                           Ui.WaitUntil(Function() child.IsDisposed, 5)
                       End If
@@ -43,7 +43,7 @@ Public Class MenuTests
                   mdi.Close()
               End Sub,
               dialog:=Sub(f)
-                          opened = f.Name
+                          opened = f.GetType().Name
                           f.Close()
                       End Sub)
     End Sub

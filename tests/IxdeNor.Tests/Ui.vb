@@ -55,6 +55,7 @@ Public Module Ui
         ' A window left open that nothing closes would hold the thread for good: the test then
         ' fails after ten minutes, and so does every later one at once.
         If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
+        Host.Invoke(New Action(AddressOf HideLeftovers))
         Dim run = Host.BeginInvoke(steps)
         If Not run.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(10)) Then
             Stuck = True
@@ -74,6 +75,16 @@ Public Module Ui
         Loop
         Return done()
     End Function
+
+    ''' <summary>
+    ''' A test that failed half-way leaves its windows open: each test starts with none shown.
+    ''' </summary>
+    Private Sub HideLeftovers()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.IsMdiChild Then f.Close() Else f.Hide()
+        Next
+        Application.DoEvents()
+    End Sub
 
     Private Sub CloseModals(sender As Object, e As EventArgs)
         ' A dialog closed is hidden, not disposed: shown again, it is handled again.
