@@ -741,9 +741,9 @@ Public Class frmNHIF
 
             For Each r As DataGridViewRow In dgvExport.Rows
 
-                ' Rows whose first cell is empty or Nothing are skipped, because Nothing compares
-                ' equal to "" here.
-                If Not r.Cells(0).Value = "" Then
+                ' Rows whose first cell is empty or Nothing are skipped. The cell is read as text,
+                ' since the NHIF grid numbers its rows with Integers, which cannot compare to "".
+                If Not CStr(r.Cells(0).Value) = "" Then
 
                     For j As Integer = 0 To dgvExport.Columns.Count - 1
 
