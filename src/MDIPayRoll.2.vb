@@ -416,7 +416,25 @@ Partial Public Class MDIPayRoll
                 End If
                 Select Case TypeofReport
                     Case "rbPayslips"
-                        PreviewInlinePayrollReport(GetValueID("prp_employees", "EmployeeNo", "Id", Me.cboSearchValue.Text), PayrollID, "PayRoll\Payslips", Me.cboPrinter.Text)
+                        ' As frmPayrollReports.Payslips: the payslip of the employee number entered,
+                        ' or with none entered every payslip of a period that has any.
+                        If PayrollID = 0 Then
+                            MsgBox("You have not selected any Payroll Period")
+                        ElseIf Me.cboSearchValue.Text <> "" Then
+                            If GetValueID("prp_employees", "EmployeeNo", "Id", Me.cboSearchValue.Text) > 0 Then
+                                PreviewInlinePayrollReport(GetValueID("prp_employees", "EmployeeNo", "Id", Me.cboSearchValue.Text), PayrollID, "PayRoll\Payslips", Me.cboPrinter.Text)
+                            End If
+                        Else
+                            cmd2 = New SqlClient.SqlCommand("GetEmpWithPaySlip2", Conn()) With {.CommandType = CommandType.StoredProcedure}
+                            cmd2.Parameters.AddWithValue("@PayrollID", PayrollID)
+                            dr2 = cmd2.ExecuteReader()
+                            If dr2.HasRows Then
+                                PreviewInlinePayrollReport(0, PayrollID, "PayRoll\Payslips", Me.cboPrinter.Text)
+                            Else
+                                MsgBox("No Records Found")
+                            End If
+                            cmd2.Connection.Close()
+                        End If
                     Case "rbPAYE"
                         PreviewInlinePayrollReport1(PayrollID, "PayRoll\PAYE", Me.cboPrinter.Text, 0)
                     Case "rbNHIF"
@@ -426,7 +444,7 @@ Partial Public Class MDIPayRoll
                     Case "rbPayrollSummary"
                         PreviewInlinePayrollReport3(PayrollID, "PayRoll\PayRollSummary", "UnitId", UnitID, Me.cboPrinter.Text)
                     Case "rbMusterRoll"
-                        PreviewInlinePayrollReport3B(PayrollID, "PayRoll\MusterRollb", "UnitId", UnitID, Me.cboPrinter.Text)
+                        PreviewInlinePayrollReport3B(PayrollID, "PayRoll\MusterRollb", "UnitId", UnitID, Me.cboPrinter.Text, Me.cboSearchValue.Text)
                     Case "rbBankTransfer"
                         CheckEmptycboField(Me.cboPayMode, ErrorPayErr, "Select Payment Mode")
                         If Not HasErrors Then

@@ -232,7 +232,7 @@ Module ModReports
 
     End Sub
 
-    Public Sub PreviewInlinePayrollReport3B(ByVal PayrollNum As Integer, ByVal REPORTNAME As String, ByVal txt As String, ByVal txtValue As Integer, ByVal PrintOption As String)
+    Public Sub PreviewInlinePayrollReport3B(ByVal PayrollNum As Integer, ByVal REPORTNAME As String, ByVal txt As String, ByVal txtValue As Integer, ByVal PrintOption As String, Optional ByVal DisplayText As String = Nothing)
         Dim pd As New PrinterSettings
         Dim myReportdocument As New ReportDocument
         Dim myTableLogonInfo As New TableLogOnInfo
@@ -252,9 +252,9 @@ Module ModReports
 
         myReportdocument.SetParameterValue("@PayrollID", PayrollNum)
         myReportdocument.SetParameterValue("@CompanyId", CurrentCompanyID)
-        ' The caption is read from the combo box on the default instance of frmPayrollReports, so
-        ' it reflects whatever that box shows when this runs.
-        myReportdocument.SetParameterValue("@DisplayText", frmPayrollReports.cboSearchValue.Text)
+        ' The caption is the DisplayText the caller passes (the MDI report panel passes its own
+        ' search box); without it, the combo box on the default instance of frmPayrollReports.
+        myReportdocument.SetParameterValue("@DisplayText", If(DisplayText, frmPayrollReports.cboSearchValue.Text))
         myReportdocument.SetParameterValue("@" & txt, txtValue)
 
         If PrintOption = "Print on Screen" Then
