@@ -1723,8 +1723,9 @@ Public Class frmGeneratePayroll
         Me.DataGridView1.CurrentCell = Nothing
         DataGridView1.Columns("PayslipID").Visible = True
         DataGridView1.Columns("IDs").Visible = True
-        DataGridView1.Columns("PayslipID").Width = 0
-        DataGridView1.Columns("IDs").Width = 0
+        ' As narrow as a column may be: .NET clips a width of 0 to MinimumWidth, Mono refuses it.
+        DataGridView1.Columns("PayslipID").Width = DataGridView1.Columns("PayslipID").MinimumWidth
+        DataGridView1.Columns("IDs").Width = DataGridView1.Columns("IDs").MinimumWidth
         DataGridView1.Columns("PayslipID").DefaultCellStyle.ForeColor = Color.White
         DataGridView1.Columns("IDs").DefaultCellStyle.ForeColor = Color.White
         DataGridView1.Rows.Clear()
