@@ -68,6 +68,8 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             Handled.Add(f)
+            ' Closed, it is forgotten, so the same form shown again is handled again.
+            AddHandler f.FormClosed, Sub() Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
