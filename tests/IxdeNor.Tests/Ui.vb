@@ -94,6 +94,8 @@ Public Module Ui
             ' Only once shown: a Load that calls DoEvents lets this timer tick before then.
             If Not CBool(GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)) Then Continue For
             Handled.Add(f)
+            ' Closed, it is forgotten, so the same form shown again is handled again.
+            AddHandler f.FormClosed, Sub() Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
