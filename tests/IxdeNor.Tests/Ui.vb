@@ -87,14 +87,12 @@ Public Module Ui
     End Sub
 
     Private Sub CloseModals(sender As Object, e As EventArgs)
-        ' A dialog closed is hidden, not disposed: shown again, it is handled again.
-        Handled.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             ' Only once shown: a Load that calls DoEvents lets this timer tick before then.
             If Not CBool(GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)) Then Continue For
             Handled.Add(f)
-            ' Closed, it is forgotten, so the same form shown again is handled again.
+            ' A dialog closed is hidden, not disposed: forgotten, it is handled again when shown again.
             AddHandler f.FormClosed, Sub() Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
