@@ -103,7 +103,6 @@ Public Class frmBankBranches
 
     Private Sub btnok_Click(sender As System.Object, e As System.EventArgs) Handles btnok.Click
         If Me.dgvBankBranches.RowCount > 0 Then
-            Importing = True
             For Each row As DataGridViewRow In Me.dgvBankBranches.Rows
                 ' A zero ID marks the row as new for UpdateDosages.
                 If String.IsNullOrEmpty(row.Cells("BranchID").Value) Then row.Cells("BranchID").Value = 0
