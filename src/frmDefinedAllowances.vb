@@ -18,6 +18,12 @@ Public Class frmDefinedAllowances
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        If dgvDefinedAllowances.Rows.Count > 0 Then
+            ' Removes the selected employee's allowance once DELETESELECTED has been confirmed,
+            ' then reloads the grid and the total.
+            DELETESELECTED("prp_EmployeeDefinedAllowances", "DefinedAllowanceID", dgvDefinedAllowances.Rows(dgvDefinedAllowances.CurrentRow.Index).Cells("DefinedID").Value)
+            GetEmployeeDefinedAllowances(dgvDefinedAllowances, cboDefinedAllowances.SelectedValue)
+        End If
     End Sub
 
     Private Sub btnok_Click(sender As Object, e As EventArgs) Handles btnok.Click

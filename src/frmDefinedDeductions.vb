@@ -28,7 +28,12 @@ Public Class frmDefinedDeductions
     End Sub
 
     Private Sub btnDelete_Click(sender As System.Object, e As System.EventArgs) Handles btnDelete.Click
-
+        If Me.dgvDefinedDeductions.Rows.Count > 0 Then
+            ' Removes the selected employee's deduction once DELETESELECTED has been confirmed,
+            ' then reloads the grid and the total.
+            DELETESELECTED("prp_EmployeeDefinedDeductions", "DefinedID", Me.dgvDefinedDeductions.Rows(Me.dgvDefinedDeductions.CurrentRow.Index).Cells("DefinedID").Value)
+            GetEmployeeDefinedDeducts(Me.dgvDefinedDeductions, Me.cboDefinedDeductions.SelectedValue)
+        End If
     End Sub
 
     Private Sub btnok_Click(sender As System.Object, e As System.EventArgs) Handles btnok.Click
