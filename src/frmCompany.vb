@@ -166,7 +166,8 @@ Public Class frmCompany
                 txtVATNO.Text = dr(10).ToString
                 txtWebsite.Text = dr(11).ToString
                 txtCountry.Text = dr(12).ToString
-                cboCurrency.SelectedValue = dr(13).ToString
+                ' Kept as the column's type: Mono selects the item by Equals, not by converting.
+                cboCurrency.SelectedValue = dr(13)
             End While
             Conn.Close()
         End If

@@ -26,6 +26,8 @@ Partial Class frmEmpBankDetails
         Me.cboBank = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.cboBranch = New System.Windows.Forms.ComboBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txtAccountNo = New System.Windows.Forms.TextBox()
         Me.btnSave = New System.Windows.Forms.Button()
         Me.btnCancel = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -66,20 +68,36 @@ Partial Class frmEmpBankDetails
         Me.cboBranch.TabIndex = 3
         Me.cboBranch.Name = "cboBranch"
         '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(12, 78)
+        Me.Label3.Size = New System.Drawing.Size(80, 13)
+        Me.Label3.TabIndex = 4
+        Me.Label3.Text = "Account No."
+        Me.Label3.Name = "Label3"
+        '
+        'txtAccountNo
+        '
+        Me.txtAccountNo.Location = New System.Drawing.Point(85, 75)
+        Me.txtAccountNo.Size = New System.Drawing.Size(235, 20)
+        Me.txtAccountNo.TabIndex = 5
+        Me.txtAccountNo.Name = "txtAccountNo"
+        '
         'btnSave
         '
-        Me.btnSave.Location = New System.Drawing.Point(164, 82)
+        Me.btnSave.Location = New System.Drawing.Point(164, 112)
         Me.btnSave.Size = New System.Drawing.Size(75, 23)
-        Me.btnSave.TabIndex = 4
+        Me.btnSave.TabIndex = 6
         Me.btnSave.Text = "Save"
         Me.btnSave.UseVisualStyleBackColor = True
         Me.btnSave.Name = "btnSave"
         '
         'btnCancel
         '
-        Me.btnCancel.Location = New System.Drawing.Point(245, 82)
+        Me.btnCancel.Location = New System.Drawing.Point(245, 112)
         Me.btnCancel.Size = New System.Drawing.Size(75, 23)
-        Me.btnCancel.TabIndex = 5
+        Me.btnCancel.TabIndex = 7
         Me.btnCancel.Text = "Cancel"
         Me.btnCancel.UseVisualStyleBackColor = True
         Me.btnCancel.Name = "btnCancel"
@@ -90,9 +108,11 @@ Partial Class frmEmpBankDetails
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(332, 117)
+        Me.ClientSize = New System.Drawing.Size(332, 147)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnSave)
+        Me.Controls.Add(Me.txtAccountNo)
+        Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.cboBranch)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.cboBank)
@@ -112,6 +132,8 @@ Partial Class frmEmpBankDetails
     Friend WithEvents cboBank As System.Windows.Forms.ComboBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents cboBranch As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtAccountNo As System.Windows.Forms.TextBox
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 ''' <summary>
-''' Edits the bank and branch of employee EditEmpNo. The employee form sends no bank details of
-''' its own, so this dialog is where they are changed.
+''' Edits the bank, branch and account number of employee EditEmpNo. The employee form shows
+''' them read-only and sends no bank or branch of its own, so this dialog is where they are changed.
 ''' </summary>
 Public Class frmEmpBankDetails
 
@@ -13,13 +13,14 @@ Public Class frmEmpBankDetails
         ListBanksNew(cboBank)
         cboBank.SelectedIndex = -1
 
-        Dim cmd As New SqlCommand("SELECT BankID, BranchID FROM prp_employees WHERE Id=@EmpID", Conn)
+        Dim cmd As New SqlCommand("SELECT BankID, BranchID, AccountNo FROM prp_employees WHERE Id=@EmpID", Conn)
         cmd.CommandType = CommandType.Text
         cmd.Parameters.AddWithValue("@EmpID", EditEmpNo)
         Dim dr As SqlDataReader = cmd.ExecuteReader()
         While dr.Read()
             BankID = CInt(dr("BankID").ToString)
             BranchID = CInt(dr("BranchID").ToString)
+            txtAccountNo.Text = dr("AccountNo").ToString
         End While
         cmd.Connection.Close()
 
@@ -42,16 +43,18 @@ Public Class frmEmpBankDetails
             MsgBox("Select the Bank and the Branch", MsgBoxStyle.Exclamation, "Bank Details")
             Exit Sub
         End If
-        Dim cmd As New SqlCommand("UPDATE prp_employees SET BankID=@BankID, BranchID=@BranchID WHERE Id=@EmpID", Conn)
+        Dim cmd As New SqlCommand("UPDATE prp_employees SET BankID=@BankID, BranchID=@BranchID, AccountNo=@AccountNo WHERE Id=@EmpID", Conn)
         cmd.CommandType = CommandType.Text
         cmd.Parameters.AddWithValue("@BankID", CInt(cboBank.SelectedValue))
         cmd.Parameters.AddWithValue("@BranchID", CInt(cboBranch.SelectedValue))
+        cmd.Parameters.AddWithValue("@AccountNo", txtAccountNo.Text)
         cmd.Parameters.AddWithValue("@EmpID", EditEmpNo)
         Try
             cmd.ExecuteNonQuery()
             ' The employee form's read-only bank boxes show the new choice.
             frmEmployeeDetails.txtBankName.Text = cboBank.Text
             frmEmployeeDetails.txtBranchName.Text = cboBranch.Text
+            frmEmployeeDetails.txtAccountNo.Text = txtAccountNo.Text
             MsgBox("Bank Details Updated", MsgBoxStyle.Information, "Bank Details")
             Me.Close()
         Catch ex As Exception

@@ -164,16 +164,19 @@ Public Class frmEmployeeDetails
                     Me.txtIDNo.Text = dtr("IDNo").ToString
                     Me.dtpBirthDate.Value = dtr("BirthDate").ToString
                     Me.chkIsActive.CheckState = dtr("Status").ToString
+                    ' The combos' values keep the column's type: Mono selects by Equals, so the
+                    ' text "2" would match no item where .NET converts it.
+                    Me.cboGender.SelectedValue = dtr("Gender")
                     jobID = dtr("Job_Title").ToString
 
                     ' Setting this may raise SelectedIndexChanged and relist job posts. The
                     ' explicit relist after the loop covers either case.
-                    Me.cboAdminUnit.SelectedValue = dtr("Job_Group").ToString
+                    Me.cboAdminUnit.SelectedValue = dtr("Job_Group")
                     AdminUnitID = dtr("Job_Group").ToString
 
                     Me.txtBasicPay.Text = dtr("BasicPay").ToString
-                    Me.cboPayFrequency.SelectedValue = dtr("PayFreq").ToString
-                    Me.cboPayMode.SelectedValue = dtr("PayMode").ToString
+                    Me.cboPayFrequency.SelectedValue = dtr("PayFreq")
+                    Me.cboPayMode.SelectedValue = dtr("PayMode")
                     BankID = dtr("BankID").ToString
                     BranchID = dtr("BranchID").ToString
                     Me.txtAccountNo.Text = dtr("AccountNo").ToString

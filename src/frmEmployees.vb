@@ -97,7 +97,8 @@ Public Class frmEmployees
         If Me.lstvEmployees.SelectedItems.Count > 0 Then
             ' The first column is the hidden zero-width "ID" column, so SubItems(0) holds the
             ' employee key. Only the first selected row counts; ticked checkboxes are ignored.
-            CurrentEmployeeID = Me.lstvEmployees.SelectedItems.Item(0).SubItems(0).Text
+            ' frmEmployeeDetails loads the employee named by EditEmpNo when it opens.
+            frmEmployeeDetails.EditEmpNo = Me.lstvEmployees.SelectedItems.Item(0).SubItems(0).Text
             frmEmployeeDetails.ShowDialog()
         Else
             MsgBox("Please Select Record to Edit")

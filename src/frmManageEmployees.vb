@@ -179,6 +179,11 @@ Public Class frmManageEmployees
                     MsgBox("The Selected Record CANNOT be deleted", vbCritical, "Delete Employee Details")
                     Exit Sub
                 End If
+                ' The list is loaded again behind the wait window, which LoadEmployees closes.
+                frmProcessing.Show()
+                DeleteEmployeeLoans(EmpNo)
+                DELETESELECTEDDETAILS("prp_employees", "Id", EmpNo)
+                LoadEmployees(dgvEmployees, cboJobTitles.SelectedValue)
             End If
         End If
     End Sub
@@ -392,11 +397,12 @@ Public Class frmManageEmployees
         Panel2.Enabled = False
         AddColumnNames(dgvEmployees)
         dgvEmployees.CurrentCell = Nothing
-        ' IDs and IDNo are shown during the load, with IDs at width 0 and white text.
+        ' IDs and IDNo are shown during the load, with IDs at its narrowest and white text.
         ' RunWorkerCompleted hides both columns again and resets the IDs text to black.
         dgvEmployees.Columns("IDs").Visible = True
         dgvEmployees.Columns("IDNo").Visible = True
-        dgvEmployees.Columns("IDs").Width = 0
+        ' .NET clamps a width below MinimumWidth to it; Mono throws, so the minimum is set.
+        dgvEmployees.Columns("IDs").Width = dgvEmployees.Columns("IDs").MinimumWidth
         dgvEmployees.Columns("IDs").DefaultCellStyle.ForeColor = Color.White
         dgvEmployees.Rows.Clear()
         bwLoad.RunWorkerAsync()

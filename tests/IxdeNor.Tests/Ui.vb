@@ -68,6 +68,8 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             Handled.Add(f)
+            ' A closed dialog is hidden, not disposed, and its default instance may be shown again.
+            AddHandler f.VisibleChanged, Sub() If Not f.Visible Then Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
