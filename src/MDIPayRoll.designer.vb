@@ -147,7 +147,6 @@ Partial Class MDIPayRoll
         Me.ExportToolStripMenuItem.Name = "ExportToolStripMenuItem"
         Me.ExportToolStripMenuItem.Size = New System.Drawing.Size(168, 22)
         Me.ExportToolStripMenuItem.Text = "Export"
-        Me.ExportToolStripMenuItem.Visible = False
         '
         'EmployeesToolStripMenuItem1
         '
@@ -191,7 +190,6 @@ Partial Class MDIPayRoll
         Me.DepartmentsToolStripMenuItem.Name = "DepartmentsToolStripMenuItem"
         Me.DepartmentsToolStripMenuItem.Size = New System.Drawing.Size(142, 22)
         Me.DepartmentsToolStripMenuItem.Text = "Departments"
-        Me.DepartmentsToolStripMenuItem.Visible = False
         '
         'JobTitlesToolStripMenuItem
         '
@@ -218,7 +216,6 @@ Partial Class MDIPayRoll
         Me.PersonalDetailsToolStripMenuItem.Name = "PersonalDetailsToolStripMenuItem"
         Me.PersonalDetailsToolStripMenuItem.Size = New System.Drawing.Size(188, 22)
         Me.PersonalDetailsToolStripMenuItem.Text = "Personal Details"
-        Me.PersonalDetailsToolStripMenuItem.Visible = False
         '
         'ManageEmployeesToolStripMenuItem
         '

@@ -167,12 +167,13 @@ Public Class frmImports
     Public Sub CheckEmptyValues(ByRef dgv As DataGridView)
         For Each dr As DataGridViewRow In dgv.Rows
             dgv.CurrentCell = dgv.Item(0, dr.Index)
+            ' Black is set once per row, so a later filled cell does not clear an earlier blank's red.
+            dr.DefaultCellStyle.ForeColor = Color.Black
             For c As Integer = 0 To dgv.Columns.Count - 1
                 If IsDBNull(dr.Cells(c).Value) Then
                     dr.DefaultCellStyle.ForeColor = Color.Red
                     dr.Cells(c).ToolTipText = dgv.Columns(c).HeaderCell.Value & " is Required"
                 Else
-                    dr.DefaultCellStyle.ForeColor = Color.Black
                     dr.Cells(c).ToolTipText = ""
                 End If
             Next
@@ -306,7 +307,8 @@ Public Class frmImports
                 dgv.Columns.Add("ImportDesc", "Import Details")
             End If
             For Each dr As DataGridViewRow In dgv.Rows
-                If Not String.IsNullOrEmpty(dr.Cells("SurName").Value) And Not String.IsNullOrEmpty(dr.Cells("EmployeeNo").Value) Then
+                ' A blank cell holds DBNull, which does not convert to String; its text is empty.
+                If Not String.IsNullOrEmpty(dr.Cells("SurName").Value.ToString) And Not String.IsNullOrEmpty(dr.Cells("EmployeeNo").Value.ToString) Then
                     ' A result below 1 is treated as a new employee. An existing one is only
                     ' overwritten when the update box is ticked.
                     Dim EmployeeID As Integer = ItemExistsCheck("prp_employees", "EmployeeNo", "Id", dr.Cells("EmployeeNo").Value)

@@ -103,8 +103,10 @@ Public Class CompanyTests
     Public Sub DepartmentsAreListedAddedAndRenamed()
         Start.Database()
         Dim before, added, renamed As List(Of String)
+        Dim offered As Boolean
         Ui.Do(Sub()
                   Start.Login()
+                  offered = Forms.MDIPayRoll.DepartmentsToolStripMenuItem.Available
                   Forms.MDIPayRoll.DepartmentsToolStripMenuItem.PerformClick()
                   Forms.MDIPayRoll.Close()
               End Sub,
@@ -119,6 +121,7 @@ Public Class CompanyTests
                           renamed = Names(grid, "DeptName")
                           departments.btncancel.PerformClick()
                       End Sub)
+        Assert.True(offered)
         Assert.Contains("Finance", before)
         Assert.Contains("Logistics", added)
         Assert.Contains("Logistics and Transport", renamed)

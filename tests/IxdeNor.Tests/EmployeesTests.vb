@@ -162,9 +162,11 @@ Public Class EmployeesTests
     Public Sub PersonalDetailsOpensTheSelectedEmployeeForEditing()
         Start.Database()
         Dim shown As String = Nothing
+        Dim offered As Boolean
         Ui.Do(Sub()
                   Start.Login()
                   Start.Query("INSERT INTO prp_employees (EmployeeNo, FirstName, MiddleName, Gender, PayMode) VALUES ('P-301', 'MUTUA', 'GRACE', 2, 3)")
+                  offered = Forms.MDIPayRoll.PersonalDetailsToolStripMenuItem.Available
                   Forms.MDIPayRoll.PersonalDetailsToolStripMenuItem.PerformClick()
                   Forms.MDIPayRoll.Close()
               End Sub,
@@ -179,6 +181,7 @@ Public Class EmployeesTests
                           End If
                           f.Close()
                       End Sub)
+        Assert.True(offered)
         Assert.Equal("P-301 MUTUA GRACE Female Cheque", shown)
     End Sub
 
@@ -225,6 +228,146 @@ Public Class EmployeesTests
         Assert.Contains("D-503", afterPayroll)
         Assert.Equal(2, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo IN ('D-502', 'D-503')").Rows.Count)
         Start.Query("DELETE FROM prp_Emp_PaySlips WHERE EMPNO IN (SELECT Id FROM prp_employees WHERE EmployeeNo='D-503')")
+    End Sub
+
+    <Fact>
+    Public Sub EmployeesAreExportedFromManageEmployeesAndTheFileMenuInTheChosenFormat()
+        Start.Database()
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), "ixdenor-employees.xls"), csv = IO.Path.ChangeExtension(xls, ".csv")
+        IO.File.Delete(xls)
+        IO.File.Delete(csv)
+        Dim offered As Boolean
+        Ui.Do(Sub()
+                  OpenManageEmployees({"X-601", "NJOROGE", "Driver", 1})
+                  ClickLink(Forms.frmManageEmployees.llExport)
+                  Forms.frmManageEmployees.btncancel.PerformClick()
+                  offered = Forms.MDIPayRoll.ExportToolStripMenuItem.Available
+                  Forms.MDIPayRoll.EmployeesToolStripMenuItem1.PerformClick()
+                  Forms.MDIPayRoll.Close()
+              End Sub, dialog:=Sub(f) ChooseFile(f, If(IO.File.Exists(xls), csv, xls)))
+        Assert.True(offered)
+        Assert.Equal(2, Ui.Messages.Where(Function(m) m = "File has been Exported Successfully").Count())
+        Dim sheet As DataTable
+        Using stream = IO.File.OpenRead(xls)
+            sheet = Excel.ExcelReaderFactory.CreateBinaryReader(stream).AsDataSet().Tables(0)
+        End Using
+        Dim rows = sheet.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+        Assert.Contains(rows, Function(r) r.StartsWith("Names|Job Title|Gender|"))
+        Assert.Contains(rows, Function(r) r.StartsWith("Njoroge|Driver|Male|"))
+        Assert.Contains(vbCrLf & "Njoroge,Driver,Male,", IO.File.ReadAllText(csv))
+    End Sub
+
+    ''' <summary>
+    ''' Writes an .xls sheet in the column order frmImports reads (RenameColumnHeaders), a header row
+    ''' first, each given row after it; Nothing leaves the cell blank.
+    ''' </summary>
+    Private Shared Function ImportSheet(ParamArray rows()() As Object) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "ixdenor-import-" & CStr(rows(0)(0)) & ".xls")
+        Dim app As New Excel.Application
+        app.Workbooks.Add()
+        Dim sheet As Excel.Worksheet = app.ActiveWorkbook.Sheets(1)
+        Dim header = {"Emp No", "Surname", "First Name", "Middle Name", "Mobile", "Email", "ID No", "Basic Pay", "Pay Mode", "Bank",
+                      "Branch", "Account No", "PIN", "NHIF No", "NSSF No", "Gender", "Other Income", "Job Title"}
+        For c = 0 To header.Length - 1
+            sheet.Cells(1, c + 1) = header(c)
+            For r = 0 To rows.Length - 1
+                If rows(r)(c) IsNot Nothing Then sheet.Cells(r + 2, c + 1) = rows(r)(c)
+            Next
+        Next
+        app.ActiveWorkbook.SaveAs(path, Excel.XlFileFormat.xlExcel8)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Opens File > Import, browses to the sheet and clicks Ok; returns whether Ok was enabled, the
+    ''' rows shown red before Ok, then per row the employee number with the result or errors it shows.
+    ''' </summary>
+    Private Shared Function Import(sheet As String, ByRef okEnabled As Boolean) As List(Of String)
+        Dim results As New List(Of String)
+        Dim enabled As Boolean
+        Ui.Do(Sub()
+                  Start.Login()
+                  Forms.MDIPayRoll.ImportToolStripMenuItem.PerformClick()
+                  Forms.MDIPayRoll.Close()
+              End Sub,
+              dialog:=Sub(f)
+                          If TypeOf f Is frmImports Then
+                              Dim importer = DirectCast(f, frmImports)
+                              importer.btnbrowse.PerformClick()
+                              enabled = importer.btnok.Enabled
+                              results.Add("Red:" & String.Concat(importer.dgvImportEmployees.Rows.Cast(Of DataGridViewRow).
+                                  Where(Function(r) r.DefaultCellStyle.ForeColor = Drawing.Color.Red).Select(Function(r) " " & r.Cells("EmployeeNo").Value)))
+                              importer.btnok.PerformClick()
+                              For Each row As DataGridViewRow In importer.dgvImportEmployees.Rows
+                                  results.Add(row.Cells("EmployeeNo").Value & " " & If(row.ErrorText, "") & If(importer.dgvImportEmployees.Columns.Contains("ImportDesc"), row.Cells("ImportDesc").Value, "") &
+                                              String.Join("", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.ToolTipText)))
+                              Next
+                              importer.btncancel.PerformClick()
+                          Else
+                              ChooseFile(f, sheet)
+                          End If
+                      End Sub)
+        okEnabled = enabled
+        Return results
+    End Function
+
+    <Fact>
+    Public Sub EmployeesAreImportedFromAnXlsSheetAndRowsWithBlanksAreReportedNotSaved()
+        Start.Database()
+        Dim okEnabled As Boolean
+        Dim results = Import(ImportSheet({"I-701", "ACHIENG", "MARY", "AKINYI", "0711000222", "mary@example.com", "30111222", 38000, "Cash", 68, 0,
+                                          "0100234", "A001112223B", "NH-701", "NS-701", "Female", 0, "Clerk"},
+                                         {"I-702", Nothing, "PAUL", "MWANGI", "0733000444", Nothing, "30555666", 25000, "Cash", 68, 0,
+                                          "0100567", "A00999", "NH-702", "NS-702", "Male", 0, "Driver"}), okEnabled)
+        Assert.True(okEnabled)
+        Assert.Equal({"Red: I-702", "I-701 Employee Details Imported Successfuly", "I-702 Employee Name or Employee Code MissingSurName is RequiredEmail is Required"}, results)
+        Assert.Contains("Import Process Complete", Ui.Messages)
+        Dim stored = Start.Query("SELECT e.FirstName, e.Email, e.BasicPay, g.GenderDesc, j.JobPostName, m.ModeName, b.BankName, e.AccountNo FROM prp_employees e " &
+                                 "JOIN prp_Gender g ON g.GenderID=e.Gender JOIN prp_JobPosts j ON j.JobPostID=e.Job_Title JOIN prp_PayModes m ON m.Pmode_id=e.PayMode " &
+                                 "JOIN prp_Banks b ON b.Id=e.BankID WHERE e.EmployeeNo='I-701'").Rows(0).ItemArray.Select(Function(v) v.ToString())
+        Assert.Equal({"ACHIENG", "mary@example.com", "38000.00", "Female", "Clerk", "Cash", "Equity Bank", "0100234"}, stored)
+        Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo='I-702'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ASheetWithAnUnknownGenderJobTitleOrPayModeIsReportedAndNotImported()
+        Start.Database()
+        Dim okEnabled As Boolean
+        Dim results = Import(ImportSheet({"I-801", "BARASA", "JOHN", "WEKESA", "0700111333", "john@example.com", "30777888", 30000, "Barter", 68, 0,
+                                          "0100890", "A00888", "NH-801", "NS-801", "Unknown", 0, "Astronaut"}), okEnabled)
+        Assert.False(okEnabled)
+        Assert.Equal({"Red:", "I-801 Pay Mode Not foundGender Not FoundJob Title Not Found"}, results)
+        Assert.Empty(Ui.Messages)
+        Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo='I-801'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ViewEmployeesListsTheActiveEmployeesAndPrintsThem()
+        Start.Database()
+        Dim shown As List(Of String) = Nothing
+        Dim page As New Drawing.Bitmap(850, 1100)
+        Ui.Do(Sub()
+                  Start.Login()
+                  Start.Query("INSERT INTO prp_employees (EmployeeNo, FirstName, MiddleName, LastName, IDNo, Mobile, Status) VALUES ('V-801', 'KARIUKI', 'JANE', 'WAMBUI', '31222333', '0722333444', 1)")
+                  Start.Query("INSERT INTO prp_employees (EmployeeNo, FirstName, Status) VALUES ('V-802', 'LEFT', 0)")
+                  Forms.MDIPayRoll.EmployeesToolStripMenuItem2.PerformClick()
+                  Dim list = Forms.frmPrintEmployees
+                  shown = list.dgvEmployees.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToList()
+                  ' No printer is installed here, so the page the Print button sends is drawn on a bitmap.
+                  Using g = Drawing.Graphics.FromImage(page)
+                      g.Clear(Drawing.Color.White)
+                      Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Drawing.Rectangle(100, 100, 650, 900), New Drawing.Rectangle(0, 0, 850, 1100), Nothing)
+                      GetType(Drawing.Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list.PrintDocument1, {e})
+                      Assert.False(e.HasMorePages)
+                  End Using
+                  list.btncancel.PerformClick()
+                  Forms.MDIPayRoll.Close()
+              End Sub)
+        Assert.Contains("V-801|KARIUKI JANE WAMBUI|31222333|0722333444", shown)
+        Assert.DoesNotContain(shown, Function(r) r.StartsWith("V-802"))
+        ' The page holds the title, the column headers and one line per listed employee.
+        Dim inked = Enumerable.Range(90, 910).Select(Function(y) Enumerable.Range(100, 650).Any(Function(x) page.GetPixel(x, y).R < 128)).ToList()
+        Assert.Equal(shown.Count + 2, Enumerable.Range(1, inked.Count - 1).Count(Function(i) inked(i) AndAlso Not inked(i - 1)))
     End Sub
 
 End Class
