@@ -63,14 +63,14 @@ Public Class EmployeesTests
         Start.Database()
         Dim all, drivers, searched, cleared, refreshed As List(Of String)
         Ui.Do(Sub()
-                  OpenManageEmployees({"M-401", "OTIENO", "Driver", 1}, {"M-402", "KAMAU", "Clerk", 0})
+                  OpenManageEmployees({"M-401", "OTIENO", "Driver", 1}, {"M-402", "QWELA", "Clerk", 0})
                   all = Listed()
                   Pick(Forms.frmManageEmployees.cboJobTitles, "Driver")
                   Ui.WaitUntil(Function() Forms.frmManageEmployees.Panel2.Enabled)
                   drivers = Listed()
                   Pick(Forms.frmManageEmployees.cboJobTitles, "- All -")
                   Ui.WaitUntil(Function() Forms.frmManageEmployees.Panel2.Enabled)
-                  Forms.frmManageEmployees.txtSearch.Text = "kam"
+                  Forms.frmManageEmployees.txtSearch.Text = "qwe"
                   searched = Listed()
                   Forms.frmManageEmployees.txtSearch.Text = ""
                   cleared = Listed()
@@ -159,6 +159,31 @@ Public Class EmployeesTests
     End Sub
 
     <Fact>
+    Public Sub AnEmployeeWithoutASurnameOrWithANumberInUseIsNotSaved()
+        Start.Database()
+        Dim surnameError As String = Nothing
+        Ui.Do(Sub()
+                  OpenManageEmployees({"E-7100", "OKELLO", "Clerk", 1})
+                  Forms.frmManageEmployees.btnAddNew.PerformClick()
+                  CloseManageEmployees()
+              End Sub,
+              dialog:=Sub(f)
+                          Dim details = DirectCast(f, frmEmployeeDetails)
+                          details.txtEmpNo.Text = "E-7100"
+                          details.btnUpdateDetails.PerformClick()
+                          surnameError = details.ErrorProvider1.GetError(details.txtSurname)
+                          details.txtSurname.Text = "Opiyo"
+                          Pick(details.cboJobTitles, "Clerk")
+                          Pick(details.cboPayMode, "Cash")
+                          details.btnUpdateDetails.PerformClick()
+                          If f.Visible Then f.Close()
+                      End Sub)
+        Assert.Equal("Employee Surname Required", surnameError)
+        Assert.Equal({"Employee No. E-7100 is already used by another employee"}, Ui.Messages)
+        Assert.Equal({"OKELLO"}, Start.Query("SELECT FirstName FROM prp_employees WHERE EmployeeNo='E-7100'").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+    End Sub
+
+    <Fact>
     Public Sub PersonalDetailsOpensTheSelectedEmployeeForEditing()
         Start.Database()
         Dim shown As String = Nothing
@@ -189,6 +214,7 @@ Public Class EmployeesTests
     Public Sub AnEmployeeWithoutPayrollRecordsIsDeleted()
         Start.Database()
         Dim before, after As List(Of String)
+        Dim waiting As Boolean
         Ui.Do(Sub()
                   OpenManageEmployees({"D-501", "ODHIAMBO", "Clerk", 1})
                   before = Listed()
@@ -196,11 +222,12 @@ Public Class EmployeesTests
                   grid.CurrentCell = grid.Rows(before.IndexOf("D-501")).Cells("EmpNos")
                   Forms.frmManageEmployees.btnDelete.PerformClick()
                   after = Listed()
+                  waiting = Forms.frmProcessing.Visible
                   CloseManageEmployees()
               End Sub, answer:=MsgBoxResult.Yes)
         Assert.Contains("D-501", before)
         Assert.DoesNotContain("D-501", after)
-        Assert.False(Forms.frmProcessing.Visible)
+        Assert.False(waiting)
         Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo='D-501'").Rows.Count)
     End Sub
 
