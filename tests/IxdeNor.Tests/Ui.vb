@@ -92,8 +92,8 @@ Public Module Ui
             ' Only once shown: a Load that calls DoEvents lets this timer tick before then.
             If Not CBool(GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)) Then Continue For
             Handled.Add(f)
-            ' A dialog closed is hidden, not disposed: forgotten, it is handled again when shown again.
-            AddHandler f.FormClosed, Sub() Handled.Remove(f)
+            ' A closed dialog is hidden, not disposed, and its default instance may be shown again.
+            AddHandler f.VisibleChanged, Sub() If Not f.Visible Then Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
