@@ -31,10 +31,15 @@ Public Class frmPrintEmployees
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         PrintDialog1.Document = PrintDocument1
-        If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            PrintRow = 0
-            PrintDocument1.Print()
-        End If
+        ' With no printer installed the dialog itself throws; the user reads why.
+        Try
+            If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                PrintRow = 0
+                PrintDocument1.Print()
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Print Employees")
+        End Try
     End Sub
 
     ''' <summary>
