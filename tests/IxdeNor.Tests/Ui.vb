@@ -55,7 +55,6 @@ Public Module Ui
         ' A window left open that nothing closes would hold the thread for good: the test then
         ' fails after ten minutes, and so does every later one at once.
         If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
-        Host.Invoke(New Action(AddressOf HideLeftovers))
         Dim run = Host.BeginInvoke(steps)
         If Not run.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(10)) Then
             Stuck = True
@@ -76,24 +75,14 @@ Public Module Ui
         Return done()
     End Function
 
-    ''' <summary>
-    ''' A test that failed half-way leaves its windows open: each test starts with none shown.
-    ''' </summary>
-    Private Sub HideLeftovers()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.IsMdiChild Then f.Close() Else f.Hide()
-        Next
-        Application.DoEvents()
-    End Sub
-
     Private Sub CloseModals(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Modal OrElse Handled.Contains(f) Then Continue For
             ' Only once shown: a Load that calls DoEvents lets this timer tick before then.
             If Not CBool(GetType(Form).GetField("shown_raised", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)) Then Continue For
             Handled.Add(f)
-            ' A closed dialog is hidden, not disposed, and its default instance may be shown again.
-            AddHandler f.VisibleChanged, Sub() If Not f.Visible Then Handled.Remove(f)
+            ' A dialog closed is hidden, not disposed: shown again, it is handled again.
+            AddHandler f.FormClosed, Sub() Handled.Remove(f)
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))
