@@ -323,14 +323,12 @@ Partial Class MDIPayRoll
         Me.ChangePeriodToolStripMenuItem.Name = "ChangePeriodToolStripMenuItem"
         Me.ChangePeriodToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.ChangePeriodToolStripMenuItem.Text = "Change Period"
-        Me.ChangePeriodToolStripMenuItem.Visible = False
         '
         'ResetDeductionsToolStripMenuItem
         '
         Me.ResetDeductionsToolStripMenuItem.Name = "ResetDeductionsToolStripMenuItem"
         Me.ResetDeductionsToolStripMenuItem.Size = New System.Drawing.Size(201, 22)
         Me.ResetDeductionsToolStripMenuItem.Text = "Reset Deductions"
-        Me.ResetDeductionsToolStripMenuItem.Visible = False
         '
         'PeriodsToolStripMenuItem
         '

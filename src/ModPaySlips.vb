@@ -20,8 +20,9 @@ Module ModPaySlips
         Dim mAllowance As Decimal = GetEmployeeAllowanceTotalNonPretax(CInt(row.Cells("IDs").Value))
         Dim OtherIncome As Decimal = CDec(row.Cells("OtherIncomes").Value)
         Dim TotalEarnings As Decimal = EmpBasicPay + OtherIncome
-        ' The allowance is added after TotalEarnings is taken, so the TotalEarnings cell leaves it
-        ' out. Taxable pay, net pay, the NSSF cell and the deduction lookups below all include it.
+        ' The allowance is added after TotalEarnings is taken, so the TotalEarnings cell counts it
+        ' once, through OtherIncome. Taxable pay, the NSSF cell and the deduction lookups below all
+        ' include it; net pay is taken from TotalEarnings, so it is not counted twice there.
         EmpBasicPay += mAllowance
 
         ''load statutory deductions total 
@@ -73,8 +74,8 @@ Module ModPaySlips
         row.Cells("T_Deduct").Value = mTotalDeduct
 
         row.Cells("PretaxDeduct").Value = TotalNonStatDeduct + TotalStatDeduct
-        row.Cells("NetPay").Value = EmpBasicPay + OtherIncome - mTotalDeduct
-        row.Cells("NetPay").ToolTipText = "Net Pay" & vbCrLf & EmpBasicPay + OtherIncome - mTotalDeduct
+        row.Cells("NetPay").Value = TotalEarnings - mTotalDeduct
+        row.Cells("NetPay").ToolTipText = "Net Pay" & vbCrLf & TotalEarnings - mTotalDeduct
 
         ' The NSSF column is optional in this grid, so it is filled only when it exists.
         If dgv.Columns.Contains("NSSF") Then
@@ -912,7 +913,7 @@ Module ModPaySlips
         row.Cells("T_Deduct").Value = mTotalDeduct
 
         row.Cells("PretaxDeduct").Value = TotalNonStatDeduct + TotalStatDeduct
-        row.Cells("NetPay").Value = FormatNumber(EmpBasicPay + OtherIncome - mTotalDeduct, 2)
+        row.Cells("NetPay").Value = FormatNumber(EmpBasicPayReal + OtherIncome - mTotalDeduct, 2)
         row.Cells("NetPay").ToolTipText = "Net Pay" & vbCrLf & EmpBasicPay - mTotalDeduct
 
         ' This assumes the grid has an NSSF column; unlike GeneratePaySlips, there is no Contains
@@ -934,7 +935,9 @@ Module ModPaySlips
         ' Month and year are sent as 0. The period is given by PayrollPeriodID.
         cmdPaySlip.Parameters.AddWithValue("@PayMonth", 0)
         cmdPaySlip.Parameters.AddWithValue("@PayYear", 0)
-        cmdPaySlip.Parameters.AddWithValue("@PayDate", frmGeneratePayroll.dtpPayrollDate.Value)
+        ' The date is read from the form that shows the grid: this runs on Generate Payroll's
+        ' worker thread, where the default frmGeneratePayroll would be a new form of its own.
+        cmdPaySlip.Parameters.AddWithValue("@PayDate", CType(dgv.FindForm(), frmGeneratePayroll).dtpPayrollDate.Value)
         cmdPaySlip.Parameters.AddWithValue("@PayFreq", 1)
         cmdPaySlip.Parameters.AddWithValue("@PayMode", GetEmpPayMode(CInt(row.Cells("IDs").Value)))
         cmdPaySlip.Parameters.AddWithValue("@BranchID", 1)

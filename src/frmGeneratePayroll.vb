@@ -22,7 +22,8 @@ Public Class frmGeneratePayroll
     Dim SavePayslips As Boolean = False
     Dim DeductionType As String = "Deductions"
     ''' <summary>
-    ''' When no period exists, both answers close the form; Yes opens period setup first.
+    ''' When no period exists, both answers close the form; Yes opens period setup first. The close
+    ''' is posted, as a form closed inside its Load is disposed before ShowDialog shows it (Mono).
     ''' </summary>
     Private Sub frmGeneratePayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lbInActiveEmployees.Items.Clear()
@@ -34,9 +35,9 @@ Public Class frmGeneratePayroll
         If PayrollPeriodID < 1 Then
             If MsgBox("No Payroll Period has been Setup!!" & vbCrLf & "Would you want to Setup a New Period Now?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "Start New Period") = MsgBoxResult.Yes Then
                 frmSelectPeriod.Show()
-                Me.Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             Else
-                Me.Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
         Else
             LoadList()
@@ -889,19 +890,23 @@ Public Class frmGeneratePayroll
 
     Private Sub bwGenerate_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) _
        Handles bwGenerate.DoWork
-        btnTaskCancel.Enabled = True
-        Panel2.Enabled = False
-        dgvEmpPayroll.Enabled = False
-        ' This runs DELETESELECTEDDETAILS on the current-period payslip, deduction and allowance
-        ' rows of every in-active employee. It does so before each Preview or Save run, without
-        ' asking and without a message.
-        CheckEmployeePayslips(True, False)
+        ' Controls and grid cells are changed on the thread that made them, through Invoke, as in
+        ' bwLoad_DoWork.
+        Invoke(Sub()
+                   btnTaskCancel.Enabled = True
+                   Panel2.Enabled = False
+                   dgvEmpPayroll.Enabled = False
+                   ' This runs DELETESELECTEDDETAILS on the current-period payslip, deduction and
+                   ' allowance rows of every in-active employee. It does so before each Preview or
+                   ' Save run, without asking and without a message.
+                   CheckEmployeePayslips(True, False)
+               End Sub)
         Try
             RecNum = 0
             ' Maximum is the number of checked rows, but RecNum counts every row visited, checked
             ' or not. The progress handler clamps with Math.Min: with 10 rows and 4 checked,
             ' Maximum is 4, the last report is 10, and the bar stays at 4.
-            pbGenerate.Maximum = TotalEmpPaySlips
+            Invoke(Sub() pbGenerate.Maximum = TotalEmpPaySlips)
             If chkCheckAll.Checked = 1 Then
                 If SavePayslips = True Then
                 End If
@@ -915,13 +920,13 @@ Public Class frmGeneratePayroll
                 End If
                 If row.Cells("GeneratePay").Value = True Then
                     If SavePayslips = False Then
-                        GeneratePaySlips(DataGridView1, row)
+                        Invoke(Sub() GeneratePaySlips(DataGridView1, row))
                         ' Each processed row waits 500 ms, so 200 checked rows take at least 100
                         ' seconds on top of the calculation time.
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Generated")
                     Else
-                        SaveEmployeePaySlipsMonthly(DataGridView1, row)
+                        Invoke(Sub() SaveEmployeePaySlipsMonthly(DataGridView1, row))
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Saved")
                     End If
@@ -1571,9 +1576,13 @@ Public Class frmGeneratePayroll
     End Sub
 
     Private Sub bwLoad_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
-        Panel1.Enabled = False
-        dgvEmpPayroll.Enabled = False
-        CheckEmployeePayslips(False, False)
+        ' Controls are changed on the thread that made them, through Invoke as AddDataRow does:
+        ' Mono's forms garble changes made from the worker's thread.
+        Invoke(Sub()
+                   Panel1.Enabled = False
+                   dgvEmpPayroll.Enabled = False
+                   CheckEmployeePayslips(False, False)
+               End Sub)
         Dim Row As DataGridViewRow = Nothing
         Dim iTotal As Integer = 0
         ' Threshold to reduce stress on the update function
@@ -1642,7 +1651,8 @@ Public Class frmGeneratePayroll
                                 Row.Cells(3).Value = sqldr.Item("EmployeeNo").ToString
                                 Row.Cells(4).Value = sqldr.Item("Names").ToString
                                 Row.Cells(5).Value = sqldr.Item("BasicPay").ToString
-                                Row.Cells(6).Value = CDbl(GetEmployeeAllowanceTotal(sqldr.Item("Id").ToString)) + CDbl(sqldr.Item("OtherIncome").ToString)
+                                ' The query's OtherIncome already holds the allowances.
+                                Row.Cells(6).Value = CDbl(sqldr.Item("OtherIncome").ToString)
                             Else
                             End If
                         End If
@@ -1723,8 +1733,10 @@ Public Class frmGeneratePayroll
         Me.DataGridView1.CurrentCell = Nothing
         DataGridView1.Columns("PayslipID").Visible = True
         DataGridView1.Columns("IDs").Visible = True
-        DataGridView1.Columns("PayslipID").Width = 0
-        DataGridView1.Columns("IDs").Width = 0
+        ' A width below MinimumWidth is the narrowest a column gets (Mono throws on it), so the
+        ' minimum is set.
+        DataGridView1.Columns("PayslipID").Width = DataGridView1.Columns("PayslipID").MinimumWidth
+        DataGridView1.Columns("IDs").Width = DataGridView1.Columns("IDs").MinimumWidth
         DataGridView1.Columns("PayslipID").DefaultCellStyle.ForeColor = Color.White
         DataGridView1.Columns("IDs").DefaultCellStyle.ForeColor = Color.White
         DataGridView1.Rows.Clear()

@@ -297,6 +297,9 @@ Partial Public Class frmProcessPayroll
 
                 LoadMonthlyDeductsB(CurrentEmployeeID)
                 btnDays.Enabled = True
+                ' A payslip of a closed period cannot be saved again; any other can.
+                btnSave.Enabled = True
+                CheckPayroll2(CurrentEmployeeID, cCurrentMonth, cCurrentYear)
             Else
 
                 ClearControl()

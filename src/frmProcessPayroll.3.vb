@@ -342,6 +342,9 @@ Partial Public Class frmProcessPayroll
     Private Sub btnChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange.Click
         ClearControl()
         frmSelectPeriod.ShowDialog()
+        ' The boxes show the period that is now active, as Load shows it.
+        txtYear.Text = cCurrentYear
+        txtMonth.Text = PayrollMonthText
     End Sub
     Private Sub chkOvertime_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 

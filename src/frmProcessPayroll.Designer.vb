@@ -317,6 +317,7 @@ Partial Class frmProcessPayroll
         Me.txtOvertime.Name = "txtOvertime"
         Me.txtOvertime.Size = New System.Drawing.Size(120, 25)
         Me.txtOvertime.TabIndex = 5
+        Me.txtOvertime.Text = "0"
         Me.txtOvertime.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'chkOvertime

@@ -342,8 +342,9 @@ Partial Public Class frmProcessPayroll
                 n = dgvDeductions.Rows.Add()
 
                 ' The amount comes from CalculateEmployeeNSSF, not from the row. The row supplies
-                ' only the ID and the labels, and each returned row adds one grid line.
-                Call PopulatedgvDeductions(n, CInt(drX.Item("ItemDeductID").ToString), drX.Item("StatutoryText").ToString, (drX.Item("NSSFText").ToString), ModPayRoll.CalculateEmployeeNSSF(BasicPayment, 1), VoluntaryNSSFAmt, 1)
+                ' only the ID and the labels, and each returned row adds one grid line. The
+                ' employee's voluntary NSSF is the VoluntaryNSSF argument, not the local above.
+                Call PopulatedgvDeductions(n, CInt(drX.Item("ItemDeductID").ToString), drX.Item("StatutoryText").ToString, (drX.Item("NSSFText").ToString), ModPayRoll.CalculateEmployeeNSSF(BasicPayment, 1), VoluntaryNSSF, 1)
 
             Loop
             Conn.Close()

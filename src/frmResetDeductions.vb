@@ -32,6 +32,7 @@ Public Class frmResetDeductions
 
     Private Sub frmResetDeductions_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ResetEmployeesStatutoryDeductions(dgvDeductions)
+        NewNonStatutoryDeductions()
     End Sub
 
     Sub NewStatutoryDeductions(ByVal dr_EmployeeDetails2 As SqlDataReader)
@@ -105,10 +106,73 @@ Public Class frmResetDeductions
         dgvDeductions.Rows(n).Cells("VoluntaryAmt").Value = VoluntaryAmt
         dgvDeductions.Rows(n).Cells("IsPreTax_S").Value = IsPreTax
     End Sub
+    ''' <summary>
+    ''' Lists the non-statutory monthly deductions of the employees listed on the statutory tab,
+    ''' with the employee's Id in the type column as Pay Heads shows it.
+    ''' </summary>
     Sub NewNonStatutoryDeductions()
+        dgvNonStatutoryDeducts.Rows.Clear()
+        For Each EmpNo As Integer In ListedEmployees().Keys
+            Dim cmd As New SqlCommand("SELECT CompanyDeductsID, CompanyDeductName, DeductAmt, IsPreTax, dbo.prp_Emp_MonthlyDeduct.IsActive FROM dbo.prp_Emp_MonthlyDeduct INNER JOIN dbo.prp_CompanyDeducts ON dbo.prp_CompanyDeducts.CompanyDeductsID = dbo.prp_Emp_MonthlyDeduct.CompanyDeductID WHERE IsStatutory = 0 AND EmpID = @EmpNo ORDER BY DeductOrdering ASC", Conn)
+            cmd.Parameters.AddWithValue("@EmpNo", EmpNo)
+            Dim dr As SqlDataReader = cmd.ExecuteReader
+            While dr.Read
+                Dim n As Integer = dgvNonStatutoryDeducts.Rows.Add()
+                dgvNonStatutoryDeducts.Rows(n).Cells("DeductID").Value = dr("CompanyDeductsID").ToString
+                dgvNonStatutoryDeducts.Rows(n).Cells("DeductTypeName").Value = "Non-Statutory (" & EmpNo & ")"
+                dgvNonStatutoryDeducts.Rows(n).Cells("DeductionName").Value = dr("CompanyDeductName").ToString
+                dgvNonStatutoryDeducts.Rows(n).Cells("DeductAmount").Value = FormatNumber(dr("DeductAmt").ToString, 2)
+                dgvNonStatutoryDeducts.Rows(n).Cells("IsPreTax").Value = CDbl(dr("IsPreTax").ToString) = 1
+                dgvNonStatutoryDeducts.Rows(n).Cells("IsEnabled").Value = CDbl(dr("IsActive").ToString) = 1
+            End While
+            cmd.Connection.Close()
+        Next
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    ''' <summary>
+    ''' The employees listed on the statutory tab, each once: Id and basic pay.
+    ''' </summary>
+    Function ListedEmployees() As Dictionary(Of Integer, Decimal)
+        Dim Listed As New Dictionary(Of Integer, Decimal)
+        For Each row As DataGridViewRow In dgvDeductions.Rows
+            Listed(CInt(row.Cells("EmployeeID").Value)) = CDec(row.Cells("BasicPay").Value)
+        Next
+        Return Listed
+    End Function
 
+    ''' <summary>
+    ''' Reset on the statutory tab: each listed deduction replaces the employee's monthly deduction
+    ''' of that kind with the amount shown, by the delete and insert the payroll's reset uses.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If dgvDeductions.RowCount > 0 AndAlso MsgBox("Are you sure you want to Reset Employee Statutory Deductions?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Reset Deductions") = MsgBoxResult.Yes Then
+            For Each row As DataGridViewRow In dgvDeductions.Rows
+                DeleteSinglePayrollDeduction(CInt(row.Cells("DeductionID").Value), CInt(row.Cells("EmployeeID").Value))
+                SaveMonthlyDeductions(CInt(row.Cells("EmployeeID").Value), CInt(row.Cells("DeductionID").Value), CStr(row.Cells("DeductName").Value), CDec(row.Cells("DeductAmt").Value))
+            Next
+            MsgBox("Completed Successfully", MsgBoxStyle.Information, "Reset Deductions")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Reset on the non-statutory tab: the listed employees' non-statutory monthly deductions are
+    ''' removed and loaded again as Generate Payroll's Reset loads them (company deductions, posted
+    ''' absenteeism, the employee's defined deductions and loan repayments), then listed.
+    ''' </summary>
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If dgvDeductions.RowCount > 0 AndAlso MsgBox("Are you sure you want to Reset Employee Non-Statutory Deductions?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Reset Deductions") = MsgBoxResult.Yes Then
+            For Each Employee In ListedEmployees()
+                Dim cmd As New SqlCommand("DELETE FROM prp_Emp_MonthlyDeduct WHERE EmpID=@EmpID AND CompanyDeductID IN (SELECT CompanyDeductsID FROM prp_CompanyDeducts WHERE IsStatutory=0)", Conn)
+                cmd.Parameters.AddWithValue("@EmpID", Employee.Key)
+                cmd.ExecuteNonQuery()
+                cmd.Connection.Close()
+                LoadAllDeductionsLatest(dgvNonStatutoryDeducts, Employee.Key, Employee.Value, 0, 0)
+                LoadAllDeductionsOnDemand(dgvNonStatutoryDeducts, Employee.Key, Employee.Value, 0, 1)
+                LoadAllEmployeeDefinedDeductions(dgvNonStatutoryDeducts, Employee.Key, Employee.Value, 0, 0)
+                LoadAllDeductionsLoans(dgvNonStatutoryDeducts, Employee.Key, Employee.Value, 0, 1)
+            Next
+            NewNonStatutoryDeductions()
+            MsgBox("Completed Successfully", MsgBoxStyle.Information, "Reset Deductions")
+        End If
     End Sub
 End Class

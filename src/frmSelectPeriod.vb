@@ -1,8 +1,8 @@
 Imports System.Data.SqlClient
 ''' <summary>
-''' Close Month: closes the active period (as Manage Periods does: the period is marked closed
-''' and its loan schedules posted) and makes the next one active, creating its row when no
-''' period exists yet for that month and year.
+''' Close Month: closes the active period (its payslips, then as Manage Periods does: the period
+''' is marked closed and its loan schedules posted) and makes the next one active, creating its
+''' row when no period exists yet for that month and year.
 ''' </summary>
 Public Class frmSelectPeriod
 
@@ -47,6 +47,7 @@ Public Class frmSelectPeriod
         If chkClosePeriod.Checked Then
             Dim ClosedMonth As Integer = cCurrentMonth
             Dim ClosedYear As Integer = cCurrentYear
+            ModPayRoll.ClosePeriod(ClosedYear, ClosedMonth)
             ModPayRoll.CloseMonthPeriod(PayrollPeriodID)
             ModPayRoll.PostLoanSchedules(ClosedMonth, ClosedYear, 1)
         End If

@@ -14,7 +14,8 @@ Public Module Ui
     Private Host As Control
     Private Answer As MsgBoxResult
     Private Dialog As Action(Of Form)
-    Private ReadOnly Handled As New HashSet(Of Form)
+    ' Each dialog with the window it had when handled: a default instance shown again is handled again.
+    Private ReadOnly Handled As New Dictionary(Of Form, IntPtr)
 
     ''' <summary>
     ''' The program's default form instances (its My.Forms), on the thread the steps run on.
@@ -66,8 +67,8 @@ Public Module Ui
 
     Private Sub CloseModals(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse Handled.Contains(f) Then Continue For
-            Handled.Add(f)
+            If Not f.Modal OrElse (Handled.ContainsKey(f) AndAlso Handled(f) = f.Handle) Then Continue For
+            Handled(f) = f.Handle
             Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             If text IsNot Nothing Then
                 Messages.Add(CStr(text.GetValue(f)))

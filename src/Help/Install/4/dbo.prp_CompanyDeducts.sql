@@ -1,4 +1,5 @@
 -- Deductions. The order gives the ids the code relies on: 1 PAYE and 2 NHIF (frmProcessPayroll), 12 Company Loan (ModPayRoll.CompanyLoanID).
+-- Company Loan is on demand: the payroll run's reset loads loans as on-demand deductions (ModPaySlips.LoadAllDeductionsLoans).
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('PAYE', 'PAYE', 0, 1, 0, 0, 0, 1, 0, 0, 1)
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('NHIF', 'NHIF', 0, 1, 0, 0, 0, 1, 0, 0, 2)
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('NSSF', 'NSSF', 0, 1, 1, 0, 0, 1, 0, 1, 3)
@@ -10,4 +11,4 @@ INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeduct
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('Union Dues', 'UNION', 0, 0, 0, 0, 0, 1, 0, 0, 9)
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('Pension Contribution', 'PENS', 0, 0, 1, 0, 0, 1, 0, 1, 10)
 INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('Insurance Premium', 'INS', 0, 0, 0, 0, 0, 1, 0, 0, 11)
-INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('Company Loan', 'LOAN', 0, 0, 0, 0, 1, 1, 0, 0, 12)
+INSERT INTO dbo.prp_CompanyDeducts (CompanyDeductName, DeductCode, CompanyDeductAmt, IsStatutory, IsPreTax, IsRecurring, IsLoan, IsActive, OnDemand, IsPension, DeductOrdering) VALUES ('Company Loan', 'LOAN', 0, 0, 0, 0, 1, 1, 1, 0, 12)
