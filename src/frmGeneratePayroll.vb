@@ -890,23 +890,19 @@ Public Class frmGeneratePayroll
 
     Private Sub bwGenerate_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) _
        Handles bwGenerate.DoWork
-        ' Controls and grid cells are changed on the thread that made them, through Invoke, as in
-        ' bwLoad_DoWork.
-        Invoke(Sub()
-                   btnTaskCancel.Enabled = True
-                   Panel2.Enabled = False
-                   dgvEmpPayroll.Enabled = False
-                   ' This runs DELETESELECTEDDETAILS on the current-period payslip, deduction and
-                   ' allowance rows of every in-active employee. It does so before each Preview or
-                   ' Save run, without asking and without a message.
-                   CheckEmployeePayslips(True, False)
-               End Sub)
+        btnTaskCancel.Enabled = True
+        Panel2.Enabled = False
+        dgvEmpPayroll.Enabled = False
+        ' This runs DELETESELECTEDDETAILS on the current-period payslip, deduction and allowance
+        ' rows of every in-active employee. It does so before each Preview or Save run, without
+        ' asking and without a message.
+        CheckEmployeePayslips(True, False)
         Try
             RecNum = 0
             ' Maximum is the number of checked rows, but RecNum counts every row visited, checked
             ' or not. The progress handler clamps with Math.Min: with 10 rows and 4 checked,
             ' Maximum is 4, the last report is 10, and the bar stays at 4.
-            Invoke(Sub() pbGenerate.Maximum = TotalEmpPaySlips)
+            pbGenerate.Maximum = TotalEmpPaySlips
             If chkCheckAll.Checked = 1 Then
                 If SavePayslips = True Then
                 End If
@@ -920,13 +916,13 @@ Public Class frmGeneratePayroll
                 End If
                 If row.Cells("GeneratePay").Value = True Then
                     If SavePayslips = False Then
-                        Invoke(Sub() GeneratePaySlips(DataGridView1, row))
+                        GeneratePaySlips(DataGridView1, row)
                         ' Each processed row waits 500 ms, so 200 checked rows take at least 100
                         ' seconds on top of the calculation time.
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Generated")
                     Else
-                        Invoke(Sub() SaveEmployeePaySlipsMonthly(DataGridView1, row))
+                        SaveEmployeePaySlipsMonthly(DataGridView1, row)
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Saved")
                     End If
@@ -1576,13 +1572,9 @@ Public Class frmGeneratePayroll
     End Sub
 
     Private Sub bwLoad_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
-        ' Controls are changed on the thread that made them, through Invoke as AddDataRow does:
-        ' Mono's forms garble changes made from the worker's thread.
-        Invoke(Sub()
-                   Panel1.Enabled = False
-                   dgvEmpPayroll.Enabled = False
-                   CheckEmployeePayslips(False, False)
-               End Sub)
+        Panel1.Enabled = False
+        dgvEmpPayroll.Enabled = False
+        CheckEmployeePayslips(False, False)
         Dim Row As DataGridViewRow = Nothing
         Dim iTotal As Integer = 0
         ' Threshold to reduce stress on the update function
@@ -1684,8 +1676,10 @@ Public Class frmGeneratePayroll
     End Sub
 
     Private Sub bwLoad_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoad.RunWorkerCompleted
-        If pbGenerate.Value < 100 Then
-            pbGenerate.Value = 100
+        ' The bar is filled to its Maximum, which a Preview or Save run sets to the number of ticked
+        ' rows: a Value above it throws, and the rest of this handler would not run.
+        If pbGenerate.Value < pbGenerate.Maximum Then
+            pbGenerate.Value = pbGenerate.Maximum
         End If
         If DataGridView1.RowCount > 0 Then
             ' Rows come in descending Id order, so the row selected here is the employee with the
