@@ -131,7 +131,6 @@ Friend Module PayrollSteps
     ''' is selected. Returns their rows.
     ''' </summary>
     Function Tick(g As frmGeneratePayroll, ParamArray nos() As String) As DataGridViewRow()
-        If Not Ui.WaitUntil(Function() g.Panel1.Enabled) Then IO.File.AppendAllText("/tmp/i9explore.log", $"busy {g.bwLoad.IsBusy} rows {g.DataGridView1.RowCount} p2 {g.Panel2.Enabled} vis {g.Visible} disp {g.IsDisposed} ctx {Threading.SynchronizationContext.Current?.GetType().Name} {Threading.SynchronizationContext.Current?.GetHashCode()}" & vbLf)
         Assert.True(Ui.WaitUntil(Function() g.Panel1.Enabled))
         g.chkCheckAll.Checked = True
         g.chkCheckAll.Checked = False
@@ -237,14 +236,7 @@ Public Class PayrollTests
     Public Sub AnEmployeeWithoutDeductionsPaysOnlyPayeAndOneWithoutPayPaysNothing()
         AddEmployee("GP300", 50000)
         AddEmployee("GP301", 0)
-        InProgram(Sub()
-                      AddHandler Application.ThreadException, Sub(o, e) IO.File.AppendAllText("/tmp/i9explore.log", "THREADEX " & e.Exception.ToString())
-                      AddHandler Forms.frmGeneratePayroll.bwLoad.DoWork, Sub() IO.File.AppendAllText("/tmp/i9explore.log", "dowork " & Threading.Thread.CurrentThread.ManagedThreadId & vbLf)
-                      AddHandler Forms.frmGeneratePayroll.bwLoad.RunWorkerCompleted, Sub(o, e) IO.File.AppendAllText("/tmp/i9explore.log", "completed " & Threading.Thread.CurrentThread.ManagedThreadId & " " & If(e.Error?.ToString(), "") & vbLf)
-                      IO.File.AppendAllText("/tmp/i9explore.log", "ui " & Threading.Thread.CurrentThread.ManagedThreadId & vbLf)
-                      AddHandler Forms.frmGeneratePayroll.Load, Sub() IO.File.AppendAllText("/tmp/i9explore.log", $"load ctx {Threading.SynchronizationContext.Current?.GetType().Name} {Threading.SynchronizationContext.Current?.GetHashCode()}" & vbLf)
-                      Forms.MDIPayRoll.GeneratePayrollToolStripMenuItem.PerformClick()
-                  End Sub,
+        InProgram(Sub() Forms.MDIPayRoll.GeneratePayrollToolStripMenuItem.PerformClick(),
                   Sub(f)
                       Dim g = DirectCast(f, frmGeneratePayroll)
                       Dim ticked = Tick(g, "GP301", "GP300")
