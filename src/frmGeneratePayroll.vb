@@ -22,7 +22,8 @@ Public Class frmGeneratePayroll
     Dim SavePayslips As Boolean = False
     Dim DeductionType As String = "Deductions"
     ''' <summary>
-    ''' When no period exists, both answers close the form; Yes opens period setup first.
+    ''' When no period exists, both answers close the form; Yes opens period setup first. The close
+    ''' is posted, as a form closed inside its Load is disposed before ShowDialog shows it (Mono).
     ''' </summary>
     Private Sub frmGeneratePayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lbInActiveEmployees.Items.Clear()
@@ -34,9 +35,9 @@ Public Class frmGeneratePayroll
         If PayrollPeriodID < 1 Then
             If MsgBox("No Payroll Period has been Setup!!" & vbCrLf & "Would you want to Setup a New Period Now?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "Start New Period") = MsgBoxResult.Yes Then
                 frmSelectPeriod.Show()
-                Me.Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             Else
-                Me.Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
         Else
             LoadList()
@@ -1642,7 +1643,8 @@ Public Class frmGeneratePayroll
                                 Row.Cells(3).Value = sqldr.Item("EmployeeNo").ToString
                                 Row.Cells(4).Value = sqldr.Item("Names").ToString
                                 Row.Cells(5).Value = sqldr.Item("BasicPay").ToString
-                                Row.Cells(6).Value = CDbl(GetEmployeeAllowanceTotal(sqldr.Item("Id").ToString)) + CDbl(sqldr.Item("OtherIncome").ToString)
+                                ' The query's OtherIncome already holds the allowances.
+                                Row.Cells(6).Value = CDbl(sqldr.Item("OtherIncome").ToString)
                             Else
                             End If
                         End If
@@ -1674,8 +1676,10 @@ Public Class frmGeneratePayroll
     End Sub
 
     Private Sub bwLoad_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoad.RunWorkerCompleted
-        If pbGenerate.Value < 100 Then
-            pbGenerate.Value = 100
+        ' The bar is filled to its Maximum, which a Preview or Save run sets to the number of ticked
+        ' rows: a Value above it throws, and the rest of this handler would not run.
+        If pbGenerate.Value < pbGenerate.Maximum Then
+            pbGenerate.Value = pbGenerate.Maximum
         End If
         If DataGridView1.RowCount > 0 Then
             ' Rows come in descending Id order, so the row selected here is the employee with the
