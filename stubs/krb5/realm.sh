@@ -1,6 +1,7 @@
 #!/bin/bash
 # Stands in for Windows logins (Integrated Security=True): a throwaway MIT Kerberos realm
-# with the SQL Server service principal MSSQLSvc/localhost and a user whose ticket is cached.
+# with the SQL Server service principals MSSQLSvc/localhost and MSSQLSvc/<this machine's name>
+# (frmBackandRestore connects by the name sysservers gives) and a user whose ticket is cached.
 # Usage: realm.sh DIR [PORT]   -- sets up (once) and starts the KDC, does kinit, and prints the
 # export lines for KRB5_CONFIG, KRB5_KDC_PROFILE and KRB5CCNAME (eval them).
 set -e
@@ -39,6 +40,7 @@ END
     kadmin.local -q "$q" >/dev/null 2>&1
   done
 fi
+kadmin.local -q "addprinc -randkey MSSQLSvc/$(hostname)" >/dev/null 2>&1 || true
 if ! { [ -f "$dir/kdc.pid" ] && kill -0 "$(cat "$dir/kdc.pid")" 2>/dev/null; }; then
   krb5kdc -P "$dir/kdc.pid"
 fi

@@ -18,8 +18,7 @@ Public Class LoginTests
                   Forms.frmSelectCompany.Show()
                   Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
                   Assert.Equal("IxdeNor Demo Company", Forms.frmSelectCompany.ListBox1.Text)
-                  Forms.frmSelectCompany.btnRefresh.PerformClick()
-                  Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
+                  Start.RefreshCompanies()
                   Assert.Equal(1, Forms.frmSelectCompany.ListBox1.Items.Count)
                   Forms.frmSelectCompany.btnSelect.PerformClick()
                   Assert.True(Forms.frmLogin.Visible)
@@ -37,8 +36,7 @@ Public Class LoginTests
                   Forms.frmSelectCompany.Show()
                   Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
                   ModConfigureDB.CompanyFileName = "other-companies.xml"
-                  Forms.frmSelectCompany.btnRefresh.PerformClick()
-                  Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
+                  Start.RefreshCompanies()
                   Forms.frmSelectCompany.btnSelect.PerformClick()
                   ModConfigureDB.CompanyFileName = "companies.xml"
                   Assert.Contains("Select a Company to Open", Ui.Messages)

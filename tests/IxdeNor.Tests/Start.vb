@@ -51,6 +51,22 @@ Public Module Start
     End Sub
 
     ''' <summary>
+    ''' Refresh on the company screen, waited out. Its worker swaps the list's data binding from its
+    ''' own thread, and a paint of the list in the middle of the swap reads a row of the old list
+    ''' through the new one (the program's design, left as written), so the forms' thread waits
+    ''' without painting until the list is filled again. Runs inside Ui.Do.
+    ''' </summary>
+    Public Sub RefreshCompanies()
+        Dim before = Forms.frmSelectCompany.ListBox1.DataSource
+        Forms.frmSelectCompany.btnRefresh.PerformClick()
+        Dim limit = Date.Now.AddSeconds(10)
+        Do Until (Forms.frmSelectCompany.ListBox1.DataSource IsNot before AndAlso Not ModConnect.IsLoading) OrElse Date.Now > limit
+            Threading.Thread.Sleep(20)
+        Loop
+        Ui.WaitUntil(Function() Forms.frmSelectCompany.btnRefresh.Enabled)
+    End Sub
+
+    ''' <summary>
     ''' Runs one statement against the company database, for a test to read back what a job stored.
     ''' </summary>
     Public Function Query(sql As String, ParamArray values() As Object) As DataTable

@@ -52,6 +52,11 @@ Public Module Ui
         Messages.Clear()
         Ui.Answer = answer
         Ui.Dialog = dialog
+        ' A step may itself call Do, for a dialog inside a job: it runs at once, on this thread.
+        If Not Host.InvokeRequired Then
+            steps()
+            Return
+        End If
         ' A window left open that nothing closes would hold the thread for good: the test then
         ' fails after ten minutes, and so does every later one at once.
         If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
