@@ -49,14 +49,23 @@ Public Module Ui
             uiThread.Start()
             ready.WaitOne()
         End If
+        ' A step may itself call Do, for a dialog inside a job: it runs at once, on this thread,
+        ' keeping the messages so far, and the outer steps get their answer and dialog back.
+        If Not Host.InvokeRequired Then
+            Dim outerAnswer = Ui.Answer, outerDialog = Ui.Dialog
+            Ui.Answer = answer
+            Ui.Dialog = dialog
+            Try
+                steps()
+            Finally
+                Ui.Answer = outerAnswer
+                Ui.Dialog = outerDialog
+            End Try
+            Return
+        End If
         Messages.Clear()
         Ui.Answer = answer
         Ui.Dialog = dialog
-        ' A step may itself call Do, for a dialog inside a job: it runs at once, on this thread.
-        If Not Host.InvokeRequired Then
-            steps()
-            Return
-        End If
         ' A window left open that nothing closes would hold the thread for good: the test then
         ' fails after ten minutes, and so does every later one at once.
         If Stuck Then Throw New TimeoutException("an earlier test left the program's window thread waiting")
