@@ -542,7 +542,8 @@ Partial Public Class MDIPayRoll
         For Each Child As Form In Me.MdiChildren
             Child.Close()
         Next
-        frmImports.ShowDialog()
+        frmImports.MdiParent = Me
+        frmImports.Show()
     End Sub
 
     Private Sub ChangePasswordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangePasswordToolStripMenuItem.Click

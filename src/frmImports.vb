@@ -227,9 +227,10 @@ Public Class frmImports
     Public Sub CheckErrors(ByRef dgv As DataGridView)
         TotalErrors = 0
         For Each dr As DataGridViewRow In dgv.Rows
-            Dim GenderID As Integer = GetValueID("prp_Gender", "GenderDesc", "GenderID", dr.Cells("Gender").Value)
-            Dim JobTitleID As Integer = GetValueID("prp_JobPosts", "JobPostName", "JobPostID", dr.Cells("JobTitle").Value)
-            Dim PaymodeID As Integer = GetValueID("prp_PayModes", "ModeName", "Pmode_id", dr.Cells("PayMode").Value)
+            ' A blank cell holds DBNull, whose text is empty and found nowhere, so it counts as a miss.
+            Dim GenderID As Integer = GetValueID("prp_Gender", "GenderDesc", "GenderID", dr.Cells("Gender").Value.ToString)
+            Dim JobTitleID As Integer = GetValueID("prp_JobPosts", "JobPostName", "JobPostID", dr.Cells("JobTitle").Value.ToString)
+            Dim PaymodeID As Integer = GetValueID("prp_PayModes", "ModeName", "Pmode_id", dr.Cells("PayMode").Value.ToString)
             'check errors
             If GenderID < 1 Then
                 TotalErrors = TotalErrors + 1

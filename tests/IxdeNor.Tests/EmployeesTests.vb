@@ -306,8 +306,9 @@ Public Class EmployeesTests
     End Function
 
     ''' <summary>
-    ''' Opens File > Import, browses to the sheet and clicks Ok; returns whether Ok was enabled, the
-    ''' rows shown red before Ok, then per row the employee number with the result or errors it shows.
+    ''' Opens File > Import, browses to the sheet, then clicks Ok, each its own step as a user clicks
+    ''' them; returns whether Ok was enabled, the rows shown red before Ok, then per row the employee
+    ''' number with the result or errors it shows.
     ''' </summary>
     Private Shared Function Import(sheet As String, ByRef okEnabled As Boolean) As List(Of String)
         Dim results As New List(Of String)
@@ -315,25 +316,23 @@ Public Class EmployeesTests
         Ui.Do(Sub()
                   Start.Login()
                   Forms.MDIPayRoll.ImportToolStripMenuItem.PerformClick()
+              End Sub)
+        Ui.Do(Sub() Forms.frmImports.btnbrowse.PerformClick(), dialog:=Sub(f) ChooseFile(f, sheet))
+        ' Reading the sheet and checking its rows shows no message, whatever the rows hold.
+        Assert.Empty(Ui.Messages)
+        Ui.Do(Sub()
+                  Dim importer = Forms.frmImports
+                  enabled = importer.btnok.Enabled
+                  results.Add("Red:" & String.Concat(importer.dgvImportEmployees.Rows.Cast(Of DataGridViewRow).
+                      Where(Function(r) r.DefaultCellStyle.ForeColor = Drawing.Color.Red).Select(Function(r) " " & r.Cells("EmployeeNo").Value)))
+                  importer.btnok.PerformClick()
+                  For Each row As DataGridViewRow In importer.dgvImportEmployees.Rows
+                      results.Add(row.Cells("EmployeeNo").Value & " " & If(row.ErrorText, "") & If(importer.dgvImportEmployees.Columns.Contains("ImportDesc"), row.Cells("ImportDesc").Value, "") &
+                                  String.Join("", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.ToolTipText)))
+                  Next
+                  importer.btncancel.PerformClick()
                   Forms.MDIPayRoll.Close()
-              End Sub,
-              dialog:=Sub(f)
-                          If TypeOf f Is frmImports Then
-                              Dim importer = DirectCast(f, frmImports)
-                              importer.btnbrowse.PerformClick()
-                              enabled = importer.btnok.Enabled
-                              results.Add("Red:" & String.Concat(importer.dgvImportEmployees.Rows.Cast(Of DataGridViewRow).
-                                  Where(Function(r) r.DefaultCellStyle.ForeColor = Drawing.Color.Red).Select(Function(r) " " & r.Cells("EmployeeNo").Value)))
-                              importer.btnok.PerformClick()
-                              For Each row As DataGridViewRow In importer.dgvImportEmployees.Rows
-                                  results.Add(row.Cells("EmployeeNo").Value & " " & If(row.ErrorText, "") & If(importer.dgvImportEmployees.Columns.Contains("ImportDesc"), row.Cells("ImportDesc").Value, "") &
-                                              String.Join("", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.ToolTipText)))
-                              Next
-                              importer.btncancel.PerformClick()
-                          Else
-                              ChooseFile(f, sheet)
-                          End If
-                      End Sub)
+              End Sub)
         okEnabled = enabled
         Return results
     End Function
@@ -360,12 +359,19 @@ Public Class EmployeesTests
     Public Sub ASheetWithAnUnknownGenderJobTitleOrPayModeIsReportedAndNotImported()
         Start.Database()
         Dim okEnabled As Boolean
+        ' A blank row between two employees is marked and counted as a miss, as an unknown value is.
         Dim results = Import(ImportSheet({"I-801", "BARASA", "JOHN", "WEKESA", "0700111333", "john@example.com", "30777888", 30000, "Barter", 68, 0,
-                                          "0100890", "A00888", "NH-801", "NS-801", "Unknown", 0, "Astronaut"}), okEnabled)
+                                          "0100890", "A00888", "NH-801", "NS-801", "Unknown", 0, "Astronaut"},
+                                         New Object(17) {},
+                                         {"I-802", "OTIENO", "JANE", "ATIENO", "0700111444", "jane@example.com", "30777999", 30000, "Cash", 68, 0,
+                                          "0100891", "A00889", "NH-802", "NS-802", "Female", 0, "Clerk"}), okEnabled)
         Assert.False(okEnabled)
-        Assert.Equal({"Red:", "I-801 Pay Mode Not foundGender Not FoundJob Title Not Found"}, results)
+        Assert.Equal({"Red: ", "I-801 Pay Mode Not foundGender Not FoundJob Title Not Found",
+                      " EmployeeNo is RequiredSurName is RequiredMiddleName is RequiredLastName is RequiredMobile is RequiredEmail is RequiredIDNO is Required" &
+                      "BasicPay is RequiredPay Mode Not foundBank is RequiredBranch is RequiredAccountNo is RequiredPIN is RequiredNHIFNO is Required" &
+                      "NSSFNO is RequiredGender Not FoundOtherIncome is RequiredJob Title Not Found", "I-802 "}, results)
         Assert.Empty(Ui.Messages)
-        Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo='I-801'").Rows.Count)
+        Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo IN ('I-801', 'I-802')").Rows.Count)
     End Sub
 
     <Fact>
