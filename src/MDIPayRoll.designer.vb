@@ -356,11 +356,9 @@ Partial Class MDIPayRoll
         '
         'ReportsToolStripMenuItem
         '
-        Me.ReportsToolStripMenuItem.Enabled = False
         Me.ReportsToolStripMenuItem.Name = "ReportsToolStripMenuItem"
         Me.ReportsToolStripMenuItem.Size = New System.Drawing.Size(153, 22)
         Me.ReportsToolStripMenuItem.Text = "Reports"
-        Me.ReportsToolStripMenuItem.Visible = False
         '
         'PAYEToolStripMenuItem
         '

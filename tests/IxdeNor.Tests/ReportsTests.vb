@@ -70,12 +70,9 @@ Public Class ReportsTests
         Return Forms.frmPayrollReports
     End Function
 
-    ''' <summary>
-    ''' Shows the main window's report panel. Its menu item (View > PayRoll > Reports) is hidden and
-    ''' disabled in the designer, so its handler is called as the menu would call it.
-    ''' </summary>
+    ''' <summary>Shows the main window's report panel: View > PayRoll > Reports.</summary>
     Private Shared Sub ShowMainReportPanel()
-        GetType(MDIPayRoll).GetMethod("ReportsToolStripMenuItem_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Forms.MDIPayRoll, {Forms.MDIPayRoll, EventArgs.Empty})
+        Forms.MDIPayRoll.ReportsToolStripMenuItem.PerformClick()
     End Sub
 
     <Fact>
