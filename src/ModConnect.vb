@@ -656,7 +656,36 @@ Module ModConnect
     End Sub
     Public Sub SetPackage(ByVal CurrentPackage As String)
     End Sub
+    ''' <summary>
+    ''' Switches the main window's menu items and toolbar buttons of each module on or off by the
+    ''' group's View right on it. A module the group has no row for is not viewable, as CheckModule
+    ''' counts rows; Login and Log Off belong to no module and stay on.
+    ''' </summary>
     Public Sub SetAccessLevel(ByVal AccessLevelName As String)
+        Dim cmd As New SqlCommand("SELECT m.ModuleName, (SELECT COUNT(*) FROM prp_AccessLevels a WHERE a.GroupID=@UserGroup AND a.ModuleID=m.ModuleID AND a.cView=1) FROM prp_Modules m", Conn)
+        cmd.Parameters.AddWithValue("@UserGroup", CInt(AccessLevelName))
+        Dim dr As SqlDataReader = cmd.ExecuteReader()
+        While dr.Read()
+            Dim Items() As ToolStripItem = {}
+            With MDIPayRoll
+                Select Case dr(0).ToString
+                    Case "File" : Items = {.FileToolStripMenuItem}
+                    Case "Organisation Info" : Items = {.OrganisationInfoToolStripMenuItem, .tsbJobTitles}
+                    Case "Employees" : Items = {.EmployeesToolStripMenuItem, .tsbEmployees, .tsbLoanManager, .tsbPayheads}
+                    Case "Payroll Settings" : Items = {.PayrollSettingsToolStripMenuItem, .AllowancesToolStripMenuItem, .DeductionsToolStripMenuItem, .PayVariablesToolStripMenuItem, .BanksToolStripMenuItem, .BankBranchesToolStripMenuItem, .PaymentModesToolStripMenuItem, .tsbDeductions}
+                    Case "Payroll" : Items = {.GeneratePayrollToolStripMenuItem, .ProcessPayrollToolStripMenuItem, .CloseMonthToolStripMenuItem, .ChangePeriodToolStripMenuItem, .ResetDeductionsToolStripMenuItem, .tsbGeneratePayslips}
+                    Case "Periods" : Items = {.PeriodsToolStripMenuItem}
+                    Case "Reports" : Items = {.ViewToolStripMenuItem}
+                    Case "Users" : Items = {.SystemSettingsToolStripMenuItem}
+                    Case "Utilities" : Items = {.LoggedUsersToolStripMenuItem, .SMSToolStripMenuItem, .tsbSMS, .tsbSMSQueue}
+                    Case "Database" : Items = {.DatabaseToolStripMenuItem, .tsbBackupRestore}
+                End Select
+            End With
+            For Each Item As ToolStripItem In Items
+                Item.Enabled = dr(1) > 0
+            Next
+        End While
+        cmd.Connection.Close()
     End Sub
     Public Sub GetCompanySettings(ByVal TypeName As String, ByVal CodeID As Integer, ByVal CompaniesFileName As String)
         Dim xml As XmlDocument = New XmlDocument()

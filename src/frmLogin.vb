@@ -50,6 +50,7 @@ Public Class frmLogin
         Me.Close()
         MDIPayRoll.MenuStrip1.Enabled = True
         MDIPayRoll.ToolStrip1.Enabled = True
+        SetAccessLevel(UserGroupID)
         MDIPayRoll.Show()
     End Sub
 

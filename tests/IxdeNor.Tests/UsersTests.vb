@@ -274,6 +274,52 @@ Public Class UsersTests
         Assert.True(newModuleListed)
     End Sub
 
+    ''' <summary>
+    ''' The main window's items that stand for each module, whose View right enables them.
+    ''' </summary>
+    Private Shared Function Enabled() As String
+        Dim main = Forms.MDIPayRoll
+        Return String.Join(" ", {main.FileToolStripMenuItem, main.EmployeesToolStripMenuItem, main.tsbEmployees, main.tsbLoanManager, main.GeneratePayrollToolStripMenuItem,
+                                 main.SystemSettingsToolStripMenuItem, main.LoggedUsersToolStripMenuItem, main.tsbSMS, main.DatabaseToolStripMenuItem, main.tsbBackupRestore,
+                                 main.tsbLogin, main.tsbLogOff}.Where(Function(i) i.Enabled).Select(Function(i) i.Name))
+    End Function
+
+    <Fact>
+    Public Sub AGroupsViewRightsSetWhichMenusItsUsersGetAtLogin()
+        Database()
+        Start.Query("DELETE FROM prp_UserGroups WHERE GroupName='I17 Clerks'")
+        Start.Query("INSERT INTO prp_UserGroups (GroupName) VALUES ('I17 Clerks')")
+        Dim group = CInt(Stored("SELECT UserGroupID FROM prp_UserGroups WHERE GroupName='I17 Clerks'"))
+        Start.Query("DELETE FROM System_users WHERE UserName='i17clerk'")
+        Start.Query("INSERT INTO System_users (UserName, Password, UserGroup, UserGroupID) VALUES ('i17clerk', @p0, 'I17 Clerks', @p1)", ModConnect.getMd5Hash("clerk17"), group)
+        Dim all = "FileToolStripMenuItem EmployeesToolStripMenuItem tsbEmployees tsbLoanManager GeneratePayrollToolStripMenuItem SystemSettingsToolStripMenuItem " &
+                  "LoggedUsersToolStripMenuItem tsbSMS DatabaseToolStripMenuItem tsbBackupRestore tsbLogin tsbLogOff"
+        Ui.Do(Sub()
+                  Start.Login()
+                  Assert.Equal(all, Enabled())
+                  Forms.MDIPayRoll.UserRightsToolStripMenuItem.PerformClick()
+              End Sub,
+              dialog:=Sub(f)
+                          Dim rights = DirectCast(f, frmSetAccessLevel)
+                          rights.cboUserGroup.SelectedValue = group
+                          rights.dgvAccessLevels.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ModuleName").Value) = "Employees").Cells("cView").Value = True
+                          rights.btnok.PerformClick()
+                          rights.Close()
+                      End Sub)
+        Assert.Equal({"Settings Saved Successfully"}, Ui.Messages)
+        Ui.Do(Sub() Forms.MDIPayRoll.tsbLogOff.PerformClick())
+        Ui.Do(Sub()
+                  Start.Login("i17clerk", "clerk17")
+                  Assert.Equal("EmployeesToolStripMenuItem tsbEmployees tsbLoanManager tsbLogin tsbLogOff", Enabled())
+              End Sub)
+        Ui.Do(Sub() Forms.MDIPayRoll.tsbLogOff.PerformClick())
+        Ui.Do(Sub()
+                  Start.Login()
+                  Assert.Equal(all, Enabled())
+                  Forms.MDIPayRoll.Close()
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub LoggedUsersListsWhoIsLoggedInAndLogOutEndsAnotherSession()
         Database()
