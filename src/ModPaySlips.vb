@@ -1319,7 +1319,7 @@ Module ModPaySlips
 
     Public Sub SaveEmpPayAllowancess(EmpID As Integer, EmpPaySlip As Integer)
         Try
-            Dim TotalDeducts As Integer = 0
+            Dim TotalDeducts As Decimal = 0
             Dim cmd As New SqlClient.SqlCommand
             Dim dr As SqlClient.SqlDataReader = Nothing
             SQLText = "ListEmployeePayAllowance"
@@ -1340,8 +1340,6 @@ Module ModPaySlips
                     If String.IsNullOrEmpty(dr.Item("DeductAmt").ToString) Then
                         TotalDeducts = 0
                     Else
-                        ' TotalDeducts is an Integer, so the string amount is converted and
-                        ' rounded to whole units.
                         TotalDeducts = dr.Item("DeductAmt").ToString
                     End If
                     If TotalDeducts > 0 Then

@@ -284,11 +284,12 @@ Partial Public Class frmProcessPayroll
             If dr.HasRows Then
                 Do While dr.Read
                     Basics = dr("BasicPay").ToString
-                    txtBasicPay.Text = FormatNumber(Basics, 2)
                     ' A String plus a Double is numeric addition here, so the box shows other
                     ' income plus allowances. For example, OtherIncome "500" with allowances of
                     ' 1,200 gives 1700. OtherIncome must convert to a number.
+                    ' It is set before the basic pay, whose TextChanged works out the earnings from it.
                     txtOvertime.Text = dr("OtherIncome").ToString + Convert.ToDouble(GetEmployeeAllowanceTotal(CurrentEmployeeID))
+                    txtBasicPay.Text = FormatNumber(Basics, 2)
                     txtEmpName.Text = dr("FirstName").ToString & " " & dr("MiddleName").ToString & " " & dr("LastName").ToString
                     txtEmpNo.Text = dr("EmployeeNo").ToString
                     txtDaysAbsent.Text = dr("EmpDaysAbsent").ToString

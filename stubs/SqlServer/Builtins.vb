@@ -95,7 +95,7 @@ Public Module Conv
                 Dim n = ToNum(v)
                 Return If(CDbl(n) <> 0, 1L, 0L)
             Case "decimal", "numeric", "money", "smallmoney"
-                Return Math.Round(CDbl(ToNum(v)), s, MidpointRounding.AwayFromZero)
+                Return Math.Round(CDbl(ToNum(v)), Math.Min(s, 15), MidpointRounding.AwayFromZero)
             Case "float", "real", "double"
                 Return CDbl(ToNum(v))
             Case "time"

@@ -368,7 +368,7 @@ Public Class PayrollSetupTests
     Public Sub AbsenteeismDaysAreChargedAtTheDailyRateOfTheBasicPayAndRemoved()
         Start.Database()
         Dim juma As String = Nothing, deduction As String = Nothing
-        Dim added As String = Nothing, updated As String = Nothing, removed As Integer, daily As Decimal
+        Dim added As String = Nothing, updated As String = Nothing, removed As Integer
         Open(Function() Forms.MDIPayRoll.ManageAbsenteeismToolStripMenuItem,
              Sub(f)
                  If TypeOf f Is frmSearchEmployee Then Pick(f, "i8AB1") : Return
@@ -378,7 +378,7 @@ Public Class PayrollSetupTests
                  a.cboDeductions.SelectedValue = CInt(deduction)
                  a.btnAddEmployee.PerformClick()
                  added = Listed(g, "EmployeeNo_1", "EmployeeNames_1", "TotalDays")
-                 g.Rows(0).Cells("TotalDays").Value = "3"
+                 g.Rows(0).Cells("TotalDays").Value = "2"
                  a.btnUpdate.PerformClick()
                  updated = Listed(g, "TotalDays", "Amount_1", "TotalAmount") & " " & a.lblTotal.Text
                  g.CurrentCell = g.Rows(0).Cells("EmployeeNames_1")
@@ -388,15 +388,14 @@ Public Class PayrollSetupTests
                  a.btncancel.PerformClick()
              End Sub, MsgBoxResult.Yes,
              Sub()
-                 juma = AddEmployee("i8AB1", "juma", 62000)
-                 daily = 62000D / Date.DaysInMonth(ModPayRoll.cCurrentYear, ModPayRoll.cCurrentMonth)
+                 juma = AddEmployee("i8AB1", "juma", 25000)
                  Start.Query("INSERT INTO prp_CompanyDeducts (CompanyDeductName, OnDemand) VALUES ('i8 Absence', 1)")
                  deduction = Stored("SELECT CompanyDeductsID FROM prp_CompanyDeducts WHERE CompanyDeductName='i8 Absence'")
              End Sub)
         ' The daily rate is the basic pay over the days of the current period's month (December 2026:
-        ' 31, so 2000 a day).
+        ' 31, so 25,000 / 31 = 806.45 a day, and 2 days 1,612.90).
         Assert.Equal(juma & ",Test Juma Eight,0.00", added)
-        Assert.Equal("3.00," & FormatNumber(daily, 2) & "," & FormatNumber(daily * 3, 2) & " Total Amount : " & FormatNumber(daily * 3, 2), updated)
+        Assert.Equal("2.00,806.45,1,612.90 Total Amount : 1,612.90", updated)
         Assert.Equal(0, removed)
         Assert.Equal({"Employee Pay Variable Updated", "Absenteeism details have been Updated", "Are you sure you want to Delete?", "Item Deleted Successfully", "Select Absenteeism Record to Delete"}, Ui.Messages)
         Assert.Null(Stored("SELECT AbsenteeismID FROM prp_Absenteeism WHERE EmpNo=@p0", juma))

@@ -156,7 +156,7 @@ End Module
 Public Class PayrollTests
 
     ''' <summary>
-    ''' Generate Payroll for one employee: basic pay 50,000, a house allowance of 5,000 (taxed), a
+    ''' Generate Payroll for one employee: basic pay 50,000, a house allowance of 5,000.50 (taxed), a
     ''' salary advance of 2,000 and a loan instalment of 1,000. Check Deductions sets up NHIF and
     ''' NSSF, Preview works out the pay, Save writes the payslip on the saved payroll date.
     ''' </summary>
@@ -164,7 +164,7 @@ Public Class PayrollTests
     Public Sub GeneratePayrollWorksOutThePayOfTheTickedEmployeesAndSavesTheirPayslips()
         Dim id = AddEmployee("GP100", 50000)
         ' What Defined Allowances stores for the employee.
-        Start.Query("INSERT INTO prp_EmployeeDefinedAllowances (AllowanceNo, EmployeeNo, DefinedAllowanceAmount, DefinedIsActive) VALUES (1, @p0, 5000, 1)", id)
+        Start.Query("INSERT INTO prp_EmployeeDefinedAllowances (AllowanceNo, EmployeeNo, DefinedAllowanceAmount, DefinedIsActive) VALUES (1, @p0, 5000.50, 1)", id)
         SetDeduction(id, 5, "Salary Advance", 2000)
         Proc("UpdateLoanSchedule", "@EmployeeNo", id, "@LoanAmt", 6000, "@MonthlyAmt", 1000, "@LoanItemNo", 12)
         Dim loan = CInt(Start.Query("SELECT LoanScheduleID FROM prp_LoanSchedules WHERE EmployeeNo=@p0", id).Rows(0)(0))
@@ -176,16 +176,16 @@ Public Class PayrollTests
                       Dim row = Tick(g, "GP100")(0)
                       g.btnCheckDeductions.PerformClick()
                       RunPayroll(g, g.btnGenerate)
-                      ' Gross 55,000; NSSF 1,080 (the flat amount above 18,000) is pre-tax, so
-                      ' 53,920 is taxed: 7,438.10 to 42,780.50, then 30% of 11,139.50 = 3,341.85,
-                      ' less the relief of 1,280 = 9,499.95. NHIF on 50,000 is 1,200. Net: 55,000 -
-                      ' 1,080 - 1,200 - 9,499.95 - 2,000 - 1,000 = 40,220.05.
-                      Assert.Equal("55,000.00 2,280.00 3,000.00 53,920.00 9,499.95 1,080.00 40,220.05",
+                      ' Gross 55,000.50; NSSF 1,080 (the flat amount above 18,000) is pre-tax, so
+                      ' 53,920.50 is taxed: 7,438.10 to 42,780.50, then 30% of 11,140 = 3,342, less
+                      ' the relief of 1,280 = 9,500.10. NHIF on 50,000 is 1,200. Net: 55,000.50 -
+                      ' 1,080 - 1,200 - 9,500.10 - 2,000 - 1,000 = 40,220.40.
+                      Assert.Equal("55,000.50 2,280.00 3,000.00 53,920.50 9,500.10 1,080.00 40,220.40",
                                    Cells(row, "TotalEarnings", "Statutory", "Non_Statutory", "TaxablePay", "PAYE", "NSSF", "NetPay"))
                       g.dtpPayrollDate.Value = #12/24/2026#
                       g.btnSavePayroll.PerformClick()
                       RunPayroll(g, g.btnSave)
-                      Assert.Equal("40,220.05", CStr(row.Cells("NetPay").Value))
+                      Assert.Equal("40,220.40", CStr(row.Cells("NetPay").Value))
                       g.btnPreviewPayslip.PerformClick()
                       Dim report = Forms.FrmReportViewer.CrystalReportViewer1.ReportSource
                       Assert.Equal($"{id} 1", $"{report.ParameterValues("@EmpID")} {report.ParameterValues("@PayrollID")}")
@@ -195,11 +195,11 @@ Public Class PayrollTests
                       g.btnSavePayroll.PerformClick()
                       g.Close()
                   End Sub)
-        Assert.Equal({"12/24/2026 00:00:00 50000.00 5000.00 1080.00 53920.00 9499.95"},
+        Assert.Equal({"12/24/2026 00:00:00 50000.00 5000.50 1080.00 53920.50 9500.10"},
                      Rows("SELECT PayDate, BasicPay, OtherIncome, Pension, TaxablePay, PAYE FROM prp_Emp_PaySlips WHERE EMPNO=@p0 AND PayrollPeriod=1", id))
-        Assert.Equal({"PAYE 9499.95", "NHIF 1200.00", "NSSF 1080.00", "Salary Advance 2000.00", "Company Loan 1000.00"},
+        Assert.Equal({"PAYE 9500.10", "NHIF 1200.00", "NSSF 1080.00", "Salary Advance 2000.00", "Company Loan 1000.00"},
                      Rows("SELECT DeductInfo, DeductAmt FROM prp_Emp_PaySlipsDeduct d JOIN prp_Emp_PaySlips p ON p.PaySlipsID=d.PaySlipsID WHERE EMPNO=@p0 ORDER BY CompanyDeductID", id))
-        Assert.Equal({"House Allowance 5000.00"},
+        Assert.Equal({"House Allowance 5000.50"},
                      Rows("SELECT AllowanceInfo, AllowanceAmt FROM prp_Emp_PaySlipsAllowance a JOIN prp_Emp_PaySlips p ON p.PaySlipsID=a.PaySlipsID WHERE EMPNO=@p0", id))
         Assert.Equal({"12/31/2026 00:00:00"}, Rows("SELECT PeriodDate FROM prp_PayRollPeriod WHERE PeriodNo=1"))
     End Sub
@@ -319,6 +319,31 @@ Public Class PayrollTests
                      Rows("SELECT DeductInfo, DeductAmt, VoluntaryAmt FROM prp_Emp_PaySlipsDeduct WHERE PaySlipsID=@p0 ORDER BY CompanyDeductID", slip))
         Assert.Equal({"Absentism 3225.81", "Sacco Contribution 2000.00"},
                      Rows("SELECT mDeductInfo, DeductAmt FROM prp_Emp_MonthlyDeduct WHERE EmpID=@p0 ORDER BY CompanyDeductID", id))
+    End Sub
+
+    ''' <summary>
+    ''' Pay Heads loading one employee after another shows each one's own earnings: basic pay plus
+    ''' that employee's allowances, not the allowances of the one loaded before.
+    ''' </summary>
+    <Fact>
+    Public Sub PayHeadsShowTheEarningsOfEachEmployeeLoadedInTurn()
+        For Each e In {("PH300", 150000D, 30000D), ("PH301", 80000D, 12500.5D)}
+            Start.Query("INSERT INTO prp_EmployeeDefinedAllowances (AllowanceNo, EmployeeNo, DefinedAllowanceAmount, DefinedIsActive) VALUES (1, @p0, @p1, 1)", AddEmployee(e.Item1, e.Item2), e.Item3)
+        Next
+        Dim earnings As New List(Of String)
+        InProgram(Sub() Forms.MDIPayRoll.PayHeadsToolStripMenuItem.PerformClick(),
+                  Sub(f)
+                      Dim p = DirectCast(f, frmProcessPayroll)
+                      For Each no In {"PH300", "PH301"}
+                          p.txtEmpNo.Text = no
+                          PressEnter(p.txtEmpNo)
+                          earnings.Add(p.txtTotalEarnings.Text)
+                      Next
+                      p.btnClose.PerformClick()
+                  End Sub,
+                  PickEmployee("PH300"), PickEmployee("PH301"))
+        ' 150,000 + 30,000, then 80,000 + 12,500.50.
+        Assert.Equal({"180000.00", "92500.50"}, earnings)
     End Sub
 
     ''' <summary>
