@@ -346,17 +346,10 @@ Partial Public Class MDIPayRoll
     End Sub
 
     ''' <summary>
-    ''' Fills the report panel's combos the way frmPayrollReports_Load fills its own, and shows the
-    ''' active period. The SMS switch is read from prp_CustomSettings once a company is open.
+    ''' Shows the active period. The SMS switch is read from prp_CustomSettings once a company is open.
     ''' </summary>
     Private Sub MDIPayRoll_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         GetCurrentPeriodDetails(tslPeriod)
-        IsLoading = True
-        PopulateYears(Me.cboYear, cCurrentYear)
-        PopulateMonths(Me.cboMonth, cCurrentMonth)
-        PopulatePayRollPaymodes(Me.cboPayMode)
-        InstalledPrinters(Me.cboPrinter)
-        IsLoading = False
         SendSMSNotification = CheckCustomSettingStatus("SendSMSNotification") > 0
     End Sub
 
@@ -392,12 +385,20 @@ Partial Public Class MDIPayRoll
     End Sub
 
     ''' <summary>
-    ''' Shows the report panel with the viewer embedded on its right, as frmPayrollReports does.
+    ''' Shows the report panel with the viewer embedded on its right, as frmPayrollReports does. Its
+    ''' combos are filled the way frmPayrollReports_Load fills its own, each time it is shown, so
+    ''' the periods saved since the login are listed.
     ''' </summary>
     Private Sub ReportsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReportsToolStripMenuItem.Click
         For Each Child As Form In Me.MdiChildren
             Child.Close()
         Next
+        IsLoading = True
+        PopulateYears(Me.cboYear, cCurrentYear)
+        PopulateMonths(Me.cboMonth, cCurrentMonth)
+        PopulatePayRollPaymodes(Me.cboPayMode)
+        InstalledPrinters(Me.cboPrinter)
+        IsLoading = False
         Me.SplitContainer1.Visible = True
         FrmReportViewer.TopLevel = False
         FrmReportViewer.FormBorderStyle = Windows.Forms.FormBorderStyle.None

@@ -120,19 +120,36 @@ Public Class ReportsTests
               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A payroll saved since the login (December 2026, the current period) is offered by the main
+    ''' window's report panel and its payslip prints there, as June 2025's do.
+    ''' </summary>
     <Fact>
-    Public Sub TheMainWindowReportPanelPrintsTheSameWay()
+    Public Sub TheMainWindowReportPanelListsThePayrollJustSavedAndPrintsTheSameWay()
         Payslips()
         Dim period = GetPayrollID(6, 2025)
         Ui.Do(Sub()
                   Start.Login()
+                  Forms.MDIPayRoll.GeneratePayrollToolStripMenuItem.PerformClick()
+              End Sub, dialog:=Sub(f)
+                                   Dim generate = DirectCast(f, frmGeneratePayroll)
+                                   Tick(generate, "R11-1")
+                                   generate.btnCheckDeductions.PerformClick()
+                                   RunPayroll(generate, generate.btnGenerate)
+                                   RunPayroll(generate, generate.btnSave)
+                                   generate.Close()
+                               End Sub)
+        Ui.Do(Sub()
                   ShowMainReportPanel()
                   Dim main = Forms.MDIPayRoll
                   Assert.True(main.SplitContainer1.Visible)
-                  main.cboYear.SelectedValue = 2025
-                  main.cboMonth.SelectedValue = 6
+                  Assert.Equal("2026 December", main.cboYear.Text & " " & main.cboMonth.Text)
                   main.rbPayslips.Checked = True
                   main.cboSearchValue.Text = "R11-1"
+                  main.btnPreview.PerformClick()
+                  Assert.Contains("@EmpID = " & EmpId("R11-1") & Environment.NewLine & "  @PayrollID = " & GetPayrollID(12, 2026), Viewer())
+                  main.cboYear.SelectedValue = 2025
+                  main.cboMonth.SelectedValue = 6
                   main.btnPreview.PerformClick()
                   Assert.Contains("@EmpID = " & EmpId("R11-1") & Environment.NewLine & "  @PayrollID = " & period, Viewer())
                   Assert.Same(main.SplitContainer1.Panel2, Forms.FrmReportViewer.Parent)
