@@ -10,8 +10,7 @@ Public Class ReportsTests
     ''' <summary>
     ''' Builds the data once per database: periods with the INSERT of frmSelectPeriod, employees with
     ''' UpdateEmployeeDetails as frmEmployeeDetails saves them, payslips with SaveEmpPayslips and
-    ''' their statutory lines as frmGeneratePayroll saves them. Runs before the login, so the
-    ''' report combos list these months and years.
+    ''' their statutory lines as frmGeneratePayroll saves them.
     ''' </summary>
     Private Shared Sub Payslips()
         Start.Database()
