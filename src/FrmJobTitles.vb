@@ -30,11 +30,12 @@ Public Class frmJobTitles
                 dgv.Rows(row).Cells("TotalEmps").Value = drSel("TotalEmps").ToString
 
             End While
-            Conn().Close()
 
         Else
             dgv.Rows.Clear()
         End If
+        drSel.Close()
+        cmdselect.Connection.Close()
     End Sub
 
     Private Sub btncancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btncancel.Click
