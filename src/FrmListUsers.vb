@@ -68,7 +68,7 @@ Public Class frmListUsers
     Sub clear()
         txtSurname.Text = "" : cboUserGroup.SelectedValue = -1
         txtOtherNames.Text = "" : chkenabled.Checked = False
-        txtUserName.Text = "" : pass = ""
+        txtUserName.Text = "" : pass = "" : oldpass = ""
         btnadd.Text = "Save"
         txtUserName.ReadOnly = False
     End Sub
@@ -244,6 +244,8 @@ Public Class frmListUsers
             Conn.Close()
         Else
             dgvUsers.Rows.Clear()
+            rs.Close()
+            loaduser.Connection.Close()
         End If
     End Sub
     Private Sub dgvUsers_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvUsers.CellClick
@@ -252,15 +254,15 @@ Public Class frmListUsers
             btndelete.Enabled = True
             btnadd.Text = "Update"
             txtUserName.Text = dgvUsers.Rows(dgvUsers.CurrentRow.Index).Cells("UnitID").Value
-            txtSurname.Text = ListView1.SelectedItems(0).SubItems(1).Text
-            txtOtherNames.Text = ListView1.SelectedItems(0).SubItems(2).Text
-            cboUserGroup.SelectedValue = ListView1.SelectedItems(0).SubItems(5).Text
-            If ListView1.SelectedItems(0).SubItems(3).Text = "Yes" Then
+            txtSurname.Text = Convert.ToString(dgvUsers.CurrentRow.Cells(1).Value)
+            txtOtherNames.Text = Convert.ToString(dgvUsers.CurrentRow.Cells(2).Value)
+            cboUserGroup.SelectedValue = Convert.ToString(dgvUsers.CurrentRow.Cells(5).Value)
+            If Convert.ToString(dgvUsers.CurrentRow.Cells(3).Value) = "Yes" Then
                 chkenabled.Checked = True
             Else
                 chkenabled.Checked = False
             End If
-            user = ListView1.SelectedItems(0).SubItems(0).Text
+            user = Convert.ToString(dgvUsers.CurrentRow.Cells(0).Value)
             Dim cmd As SqlClient.SqlCommand
             Dim dt As SqlDataReader = Nothing
             Conn()

@@ -144,10 +144,16 @@ Public Class UsersTests
                           users.txtSurname.Text = "Otieno"
                           users.chkenabled.Checked = False
                           users.btnadd.PerformClick()
+                          ' The cleared form then takes a new user, given no password.
+                          users.txtUserName.Text = "i6temp2"
+                          users.txtSurname.Text = "Achieng"
+                          users.cboUserGroup.Text = "Administrators"
+                          users.btnadd.PerformClick()
                           users.Close()
                       End Sub)
         Assert.Equal({"Otieno", "0", ModConnect.getMd5Hash("temp6")},
                      Start.Query("SELECT FirstName, Enabled, Password FROM System_users WHERE UserName='i6temp'").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+        Assert.Equal("", Stored("SELECT Password FROM System_users WHERE UserName='i6temp2'"))
         Ui.Do(Sub()
                   Start.Login()
                   Forms.MDIPayRoll.UserListToolStripMenuItem.PerformClick()
