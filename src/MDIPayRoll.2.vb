@@ -212,6 +212,9 @@ Partial Public Class MDIPayRoll
         Else
             ConnectStatus = "Internet Conection Status: Not Connected"
         End If
+    End Sub
+
+    Private Sub bgwsms_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwsms.RunWorkerCompleted
         tstlsms.Text = ConnectStatus
     End Sub
 
