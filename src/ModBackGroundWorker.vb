@@ -6,11 +6,12 @@ Module ModBackGroundWorker
     ''' waits for it. The re-entered call takes the Else branch and adds the row.
     ''' </summary>
     Private Sub AddDataRow(ByVal DataRow As DataGridViewRow)
-        If frmBW.lvItems2.InvokeRequired Then
+        Dim frm As frmBW = Application.OpenForms.OfType(Of frmBW)().FirstOrDefault()
+        If frm.lvItems2.InvokeRequired Then
             Dim SetDataRowCallBack As New SetDataRow(AddressOf AddDataRow)
-            frmBW.Invoke(SetDataRowCallBack, New Object() {DataRow})
+            frm.Invoke(SetDataRowCallBack, New Object() {DataRow})
         Else
-            frmBW.lvItems2.Rows.Add(DataRow)
+            frm.lvItems2.Rows.Add(DataRow)
         End If
 
     End Sub
