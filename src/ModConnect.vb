@@ -163,12 +163,12 @@ Module ModConnect
             cmd.Parameters.Add(param(4))
             cmd.Parameters.Add(param(5))
 
-            oRead = cmd.ExecuteReader
-            Conn.Close()
+            oRead = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Dim Message As String = ""
             While oRead.Read
                 Message = oRead(0).ToString
             End While
+            oRead.Close()
             LogUserName = ""
         Else
             MsgBox("Error occured while saving the record." & vbCrLf & "Database connection Could not be found", MsgBoxStyle.Critical)
@@ -250,12 +250,12 @@ Module ModConnect
             cmd.Parameters.Add(param(4))
             cmd.Parameters.Add(param(5))
 
-            oRead = cmd.ExecuteReader
-            Conn.Close()
+            oRead = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             Dim Message As String = ""
             While oRead.Read
                 Message = oRead(0).ToString
             End While
+            oRead.Close()
             LogUserName = ""
         Else
             MsgBox("Error occured while saving the Log Activity." & vbCrLf & "Database connection Could not be found", MsgBoxStyle.Critical)
@@ -276,7 +276,7 @@ Module ModConnect
             cboProformaNo.Items.Add(Dr(0).ToString())
 
         Loop
-        Conn.Close()
+        command.Connection.Close()
     End Sub
     Public Sub SaveUpdateProformaDetails(ByVal i As Integer, ByRef LstV As ListView, ByVal M_Proforma_id As Integer)
         Dim SqlText As String = "AddProformaInvoiceDetails"
@@ -514,7 +514,7 @@ Module ModConnect
                 Tax2Amt = (BasicPay - Tax1) * Percentage2
             End If
         Else
-            Tax1Amt = 0
+            Tax1Amt = BasicPay * Percentage1
         End If
 
         TotalTaxAmount = Tax1Amt + Tax2Amt + Tax3Amt + Tax4Amt + Tax5Amt
@@ -546,6 +546,7 @@ Module ModConnect
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & "<br/>")
         End Try
+        command.Connection.Close()
         Return ReturnCodeID
     End Function
     Public Sub LoggedIn(ByVal LoggedUsername As String, ByVal LogStatus As String)
@@ -575,6 +576,7 @@ Module ModConnect
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & "<br/>")
         End Try
+        command.Connection.Close()
 
     End Sub
 
@@ -595,6 +597,7 @@ Module ModConnect
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & "<br/>")
         End Try
+        command.Connection.Close()
     End Sub
 
 
@@ -637,6 +640,7 @@ Module ModConnect
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & "<br/>")
         End Try
+        command.Connection.Close()
         If LoginStatus = 1 Then
             Return True
         Else
@@ -701,7 +705,7 @@ Module ModConnect
         Next
     End Sub
     Public Sub GetCompanyDetails(ByVal CompanyCode As String)
-        Conn()
+        Conn().Close()
         If connected = True Then
             Dim Dr As SqlDataReader = Nothing
             Dim command As SqlCommand
@@ -714,7 +718,7 @@ Module ModConnect
                 DefaultCurrencyID = Dr("CurrencyID").ToString
                 PrinterName = Dr("PrinterName").ToString
             Loop
-            Conn.Close()
+            command.Connection.Close()
         Else
             Exit Sub
         End If
