@@ -50,9 +50,9 @@ Module ModEmails
         ' dirName must be set before calling. When it is empty, the path starts with a backslash
         ' and resolves to the root of the current drive.
         MyPDFFileName = dirName & "\" & MyFileName & PDFFileName & "_" & EmpName & ".pdf"
+        Dim oTest As ReportDocument = Nothing
         Try
 
-            Dim oTest As ReportDocument
             Dim TestLogInfo As TableLogOnInfo
             Dim I As Integer
 
@@ -99,10 +99,17 @@ Module ModEmails
             oTest.Export()
 
         Catch exp As System.Exception
-            ' Failures are shown to the user and not raised, so the caller carries on as if the
-            ' PDF had been written.
+            ' Failures are shown to the user and not raised; HasPDFErrors tells the caller that the
+            ' PDF was not written.
+            HasPDFErrors = True
             MsgBox("Error Creating PDF " & vbNewLine & exp.ToString, MsgBoxStyle.Information, "PDF Error")
             Exit Sub
+        Finally
+            If oTest IsNot Nothing Then
+                If FrmReportViewer.CrystalReportViewer1.ReportSource Is oTest Then FrmReportViewer.CrystalReportViewer1.ReportSource = Nothing
+                oTest.Close()
+                oTest.Dispose()
+            End If
         End Try
 
     End Sub

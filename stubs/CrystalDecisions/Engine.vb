@@ -42,6 +42,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
     End Class
 
     Public Class ReportDocument
+        Inherits System.ComponentModel.Component
         Private ReadOnly _parameters As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         Public Property FileName As String = ""
