@@ -49,6 +49,7 @@ Module ModExport
     Public Sub ExportToExcel(ByVal ReportsName As String, ByRef dgv As DataGridView, ByRef SaveFileDialog1 As SaveFileDialog,
                              ByVal ReportMonth As Integer, ByVal ReportYear As Integer, ByVal ExportColStart As Integer, ByVal ExportColEnd As Integer)
 
+        Dim xlApp As Excel.Application = Nothing
         Try
             Dim ActualFilepath As String = ""
             Dim xlWorkBook As Excel.Workbook
@@ -92,7 +93,7 @@ Module ModExport
                 Exit Sub
             End If
 
-            Dim xlApp As Excel.Application = New Excel.Application
+            xlApp = New Excel.Application
             Dim xlWorkSheet1 As Excel.Worksheet = New Excel.Worksheet
 
             'Here starts the offsets for Making Headers and Footers
@@ -187,10 +188,11 @@ Module ModExport
             'Finally Loop through the Starting of the Data Rows
 
             DataExportColumnStart = DataStartColumn
+            TotalAmount = 0
             For Each row As Windows.Forms.DataGridViewRow In dgv.Rows
-                ' Rows whose first cell is empty or Nothing are skipped, which includes the grid's
+                ' Rows whose first cell is empty, null or Nothing are skipped, which includes the grid's
                 ' new-row placeholder.
-                If CStr(row.Cells(0).Value) <> "" Then
+                If Convert.ToString(row.Cells(0).Value) <> "" Then
                     For i As Integer = ExportColStart To ExportColEnd
                         xlWorkSheet1.Cells(ExportRowStart, DataExportColumnStart) = row.Cells(i).Value
                         ' Ends up as the last exported column, so the footer amount sits under it.
@@ -198,6 +200,7 @@ Module ModExport
                         DataExportColumnStart = DataExportColumnStart + 1
 
                     Next
+                    If IsNumeric(row.Cells(ExportColEnd).Value) Then TotalAmount += CDec(row.Cells(ExportColEnd).Value)
                     ExportRowStart = ExportRowStart + 1
                     DataExportColumnStart = DataStartColumn
                 End If
@@ -231,6 +234,15 @@ Module ModExport
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            If xlApp IsNot Nothing Then
+                Try
+                    xlApp.DisplayAlerts = False
+                    xlApp.Workbooks.Close()
+                    xlApp.Quit()
+                    System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xlApp)
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 
