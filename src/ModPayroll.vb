@@ -54,7 +54,9 @@ Module ModPayRoll
                 ' such employee.
                 GetEmpVoluntaryNSSF = CDec(dtr(0).ToString)
             End While
+        Catch ex As InvalidCastException
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
     End Function
@@ -100,13 +102,13 @@ Module ModPayRoll
         Next
     End Sub
     Public Sub CheckDeductDuplicates(ByVal val As String, ByRef DataGridV As DataGridView, ByVal CellToCheck As String)
+        HasDuplicate = False
         If DataGridV.RowCount > 0 Then
             For I As Integer = 0 To DataGridV.Rows.Count - 1
                 If I < DataGridV.Rows.Count Then
                     If val = DataGridV.Rows(I).Cells(CellToCheck).Value Then
                         ' HasDuplicate is set on the first match. Each non-matching row before it
-                        ' resets the flag to False. With an empty grid the flag keeps the value
-                        ' from the previous call.
+                        ' resets the flag to False. With an empty grid the flag is False.
                         HasDuplicate = True
                         Exit Sub
                     Else
@@ -279,8 +281,9 @@ Module ModPayRoll
         myCmd.Parameters.AddWithValue("@OtherIncome", OtherIncome)
 
 
-        ' There is no Try here. A failing procedure call reaches the caller, and the import is not
+        ' There is no Catch here. A failing procedure call reaches the caller, and the import is not
         ' logged.
+        Try
         dr = myCmd.ExecuteReader()
         If dr.HasRows Then
             While dr.Read
@@ -288,7 +291,9 @@ Module ModPayRoll
                 retValue = dr(1).ToString
             End While
         End If
-        myCmd.Connection.Close()
+        Finally
+            myCmd.Connection.Close()
+        End Try
         'Log User Action
         LogUserName = usergroup
         ActivityLog = "Employee Record Imported"
@@ -462,7 +467,7 @@ Module ModPayRoll
                 End If
                 tslPeriod.Text = "Current Period : " & PayrollMonthText & " " & cCurrentYear
             End While
-            Conn.Close()
+            cmd.Connection.Close()
         Else
             ' With no active period, every period global is reset to zero or empty. CPaydate keeps
             ' its earlier value.
@@ -471,6 +476,7 @@ Module ModPayRoll
             cCurrentMonth = 0
             cCurrentYear = 0
             PayrollMonthText = ""
+            cmd.Connection.Close()
         End If
     End Sub
     ''' <summary>
@@ -490,12 +496,13 @@ Module ModPayRoll
                 cCurrentYear = dr("PYear").ToString
                 PayrollMonthText = dr("MonthName").ToString
             End While
-            Conn.Close()
+            cmd.Connection.Close()
         Else
             PayrollPeriodID = 0
             cCurrentMonth = 0
             cCurrentYear = 0
             PayrollMonthText = ""
+            cmd.Connection.Close()
         End If
     End Sub
     Public Function GetEmpPayMode(ByVal EmpNum As Integer) As Integer
@@ -540,7 +547,7 @@ Module ModPayRoll
                 GetPayrollID = CInt(dtr(0).ToString)
             End While
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         Conn.Close()
     End Function
@@ -611,9 +618,9 @@ Module ModPayRoll
                 StdAmt = CDec(dtr("StdAmt").ToString)
             End While
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
-        ' A failed read shows nothing here and leaves every band at zero, so any positive pay
+        ' A failed read is shown and leaves every band at zero, so any positive pay
         ' falls into the last branch and returns StdAmt, which is also zero.
         Conn.Close()
 
@@ -706,9 +713,10 @@ Module ModPayRoll
                 ' result is 0.
                 TotalNHIF = empDeductReader(0).ToString
             End While
-            Conn.Close()
+            nmyCmd.Connection.Close()
         Else
             TotalNHIF = 0
+            nmyCmd.Connection.Close()
         End If
     End Function
 
@@ -735,6 +743,8 @@ Module ModPayRoll
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If SetPeriodCmd IsNot Nothing Then SetPeriodCmd.Connection.Close()
         End Try
     End Sub
     Public Sub CloseMonthPeriod(ByVal ClosePeriodNo As Integer)
@@ -757,6 +767,8 @@ Module ModPayRoll
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If ClosePeriodCmd IsNot Nothing Then ClosePeriodCmd.Connection.Close()
         End Try
     End Sub
 
@@ -791,10 +803,10 @@ Module ModPayRoll
             While dtr.Read
                 GetEmployeePayslipNo = CInt(dtr(0).ToString)
             End While
-            mCMD.Connection.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        mCMD.Connection.Close()
     End Function
 
     Public Function GetPrintReportName(ByVal ReportName As String, ByVal DefaultReportFile As String) As String
@@ -822,10 +834,10 @@ Module ModPayRoll
                     ReportFile = dtr("FileName").ToString
                 End While
             End If
-            mCMD.Connection.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        mCMD.Connection.Close()
         Return ReportFile
     End Function
 End Module
