@@ -38,15 +38,20 @@ Module ModReports
             ' over to later reports. This method does not show the form, so the caller must.
             FrmReportViewer.CrystalReportViewer1.ShowPrintButton = True
             ' The document is not closed on the screen path because the viewer keeps it as its
-            ' ReportSource. Only the printer path below closes it.
+            ' ReportSource. The document it replaces in the viewer is closed first.
+            If TypeOf FrmReportViewer.CrystalReportViewer1.ReportSource Is ReportDocument Then
+                CType(FrmReportViewer.CrystalReportViewer1.ReportSource, ReportDocument).Close()
+            End If
             FrmReportViewer.CrystalReportViewer1.ReportSource = myReportdocument
             FrmReportViewer.CrystalReportViewer1.Refresh()
         Else
             myReportdocument.PrintOptions.PrinterName = PrintOption
-            ' PrintToPrinter(1, True, 1, 1) prints one collated copy of page 1 only, so any later
-            ' pages of the report are not printed here.
-            myReportdocument.PrintToPrinter(1, True, 1, 1)
-            myReportdocument.Close()
+            ' PrintToPrinter(1, True, 0, 0) prints one collated copy of all pages of the report.
+            Try
+                myReportdocument.PrintToPrinter(1, True, 0, 0)
+            Finally
+                myReportdocument.Close()
+            End Try
         End If
 
     End Sub
@@ -287,8 +292,8 @@ Module ModReports
             myReportdocument.Database.Tables(i).ApplyLogOnInfo(myTableLogonInfo)
         Next
 
-        ' @CompanyNo is always 1 here and does not follow CurrentCompanyID.
-        myReportdocument.SetParameterValue("@CompanyNo", 1)
+        ' @CompanyNo follows CurrentCompanyID.
+        myReportdocument.SetParameterValue("@CompanyNo", CurrentCompanyID)
         myReportdocument.SetParameterValue("@EmployeeNo", EmpNumber)
         myReportdocument.SetParameterValue("@FormMonth", Mwezi)
         myReportdocument.SetParameterValue("@FormYear", Mwaka)
