@@ -65,9 +65,9 @@ Module ModSMS
 
         If dtrGetMembers.HasRows Then
             While dtrGetMembers.Read
-                smsFirstName = dtrGetMembers("LastName").ToString()
-                smsMiddleName = dtrGetMembers("FirstName").ToString()
-                smsLastName = dtrGetMembers("MiddleName").ToString()
+                smsFirstName = dtrGetMembers("FirstName").ToString()
+                smsMiddleName = dtrGetMembers("MiddleName").ToString()
+                smsLastName = dtrGetMembers("LastName").ToString()
                 smsMobile = dtrGetMembers("Mobile").ToString()
                 ContactNames = dtrGetMembers("LastName").ToString() & " " & dtrGetMembers("FirstName").ToString & " " & dtrGetMembers("MiddleName").ToString()
             End While
@@ -78,6 +78,8 @@ Module ModSMS
             smsLastName = ""
             ContactNames = ""
         End If
+        dtrGetMembers.Close()
+        cmdGetMembers.Connection.Close()
     End Sub
 
     Public Sub AddMessagesToBeSent(ByVal smsRef As String, ByVal smsType As Integer, ByVal smsContent As String, ByVal smsDest As String, ByVal Responsemsg As String, ByVal ResponseID As String, ByVal ContactName As String, ByVal ContactID As String)
@@ -138,6 +140,8 @@ Module ModSMS
             strtxt = ""
 
         End If
+        dtrGetMembers.Close()
+        cmdGetMembers.Connection.Close()
 
         txt.Text = strtxt
 
@@ -170,6 +174,7 @@ Module ModSMS
         Dim msgID As Integer = 10001
 
         Dim message1 As String = "replace with your source string"
+        ConnectStatus = ""
         Dim msgToSend As String = ""
 
         'removes all characters in <> 
@@ -229,10 +234,12 @@ Module ModSMS
                 "&senderid=" & UrlEncode(SenderID) & _
                 "&sms=" & UrlEncode(msgToSend) & _
                 "&unicode=" & UrlEncode(CStr(0)) & _
-                "&clientsmsid=" & UrlEncode(CStr(10001))
+                "&clientsmsid=" & UrlEncode(CStr(msgID))
 
-        Dim streamReader As StreamReader
+        Dim streamReader As StreamReader = Nothing
         Dim stat As String
+        Dim myResponse As HttpWebResponse = Nothing
+        Dim responseStream As Stream = Nothing
 
         Try
 
@@ -240,8 +247,8 @@ Module ModSMS
 
             myRequest.Proxy = Nothing
 
-            Dim myResponse As HttpWebResponse = CType(myRequest.GetResponse(), HttpWebResponse)
-            Dim responseStream As Stream = myResponse.GetResponseStream()
+            myResponse = CType(myRequest.GetResponse(), HttpWebResponse)
+            responseStream = myResponse.GetResponseStream()
             streamReader = New StreamReader(responseStream)
 
             stat = streamReader.ReadToEnd()
@@ -252,9 +259,11 @@ Module ModSMS
             msgSendStatus = Regex.Replace(msgSendStatus, "\p{C}+", String.Empty)
             msgSendStatus = msgSendStatus.Replace(" ", "")
 
-            msgSendStatus = CStr(1)
-
-            msgSendResponse = "Message Sent"
+            If msgSendStatus = CStr(1) Then
+                msgSendResponse = "Message Sent"
+            Else
+                msgSendResponse = "Message Not Sent"
+            End If
 
             'Update the message details
             UpdateMessagesSent(msgID, msgSendResponse, msgSendStatus)
@@ -266,6 +275,10 @@ Module ModSMS
 
         Catch ex As Exception
             MsgBox("1: " & msgSendStatus & vbCrLf & ex.Message)
+        Finally
+            If myResponse IsNot Nothing Then myResponse.Close()
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If streamReader IsNot Nothing Then streamReader.Close()
         End Try
 
     End Sub
