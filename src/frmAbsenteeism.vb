@@ -188,6 +188,8 @@ Public Class frmAbsenteeism
         Else
             lblTotal.Text = ""
         End If
+        dr.Close()
+        cmd.Connection.Close()
     End Sub
 
     Private Sub cboMonth_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboMonth.SelectedIndexChanged
