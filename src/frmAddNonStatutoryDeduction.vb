@@ -11,6 +11,7 @@ Public Class frmAddNonStatutoryDeduction
         cmd.CommandText = "SELECT CompanyDeductsID, CompanyDeductTypeID, CompanyDeductName,IsPreTax FROM dbo.prp_CompanyDeducts WHERE dbo.prp_CompanyDeducts.IsStatutory = 0"
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
+        Try
         dr = cmd.ExecuteReader
         If dr.HasRows Then
             While dr.Read
@@ -28,6 +29,10 @@ Public Class frmAddNonStatutoryDeduction
         Else
             dgvNonStatutoryDeducts.Rows.Clear()
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
+        End Try
     End Sub
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
