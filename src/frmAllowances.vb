@@ -34,20 +34,25 @@ Public Class frmAllowances
         cmd.CommandText = "SELECT CompanyAllowancesID, CompanyAllowanceName, IsPreTax, IsPension, IsActive FROM prp_CompanyAllowances"
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
-        dr = cmd.ExecuteReader()
-        If dr.HasRows Then
-            While dr.Read
-                Dim i As Integer = dgv.Rows.Add()
-                dgv.Rows(i).Cells("AllowanceNo").Value = dr.Item("CompanyAllowancesID").ToString()
-                dgv.Rows(i).Cells("AllowanceName").Value = dr.Item("CompanyAllowanceName").ToString()
-                dgv.Rows(i).Cells("IsPreTax").Value = CBool(dr.Item("IsPreTax").ToString())
-                dgv.Rows(i).Cells("IsPension").Value = CBool(dr.Item("IsPension").ToString())
-                dgv.Rows(i).Cells("IsActive").Value = CBool(dr.Item("IsActive").ToString())
-            End While
-            Conn().Close()
-        Else
-            dgv.Rows.Clear()
-        End If
+        Try
+            dr = cmd.ExecuteReader()
+            If dr.HasRows Then
+                While dr.Read
+                    Dim i As Integer = dgv.Rows.Add()
+                    dgv.Rows(i).Cells("AllowanceNo").Value = dr.Item("CompanyAllowancesID").ToString()
+                    dgv.Rows(i).Cells("AllowanceName").Value = dr.Item("CompanyAllowanceName").ToString()
+                    dgv.Rows(i).Cells("IsPreTax").Value = CBool(dr.Item("IsPreTax").ToString())
+                    dgv.Rows(i).Cells("IsPension").Value = CBool(dr.Item("IsPension").ToString())
+                    dgv.Rows(i).Cells("IsActive").Value = CBool(dr.Item("IsActive").ToString())
+                End While
+                Conn().Close()
+            Else
+                dgv.Rows.Clear()
+            End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
+        End Try
     End Sub
 
     Public Sub UpdateAllowances(ByVal row As DataGridViewRow)
