@@ -42,10 +42,9 @@ Public Class frmBW
                 End If
             End If
             '// Calculate % of work done and report it
-            intCurrentPercent = CInt((CSng(i) / intMax) * 100)
+            intCurrentPercent = If(intMax > 0, CInt((CSng(i) / intMax) * 100), 100)
             ' Only values below 100 are reported, for example i = 250 of 500 reports 50. The final
-            ' 100% is set in RunWorkerCompleted. A count of 0 gives 0/0, which is NaN, and CInt
-            ' throws.
+            ' 100% is set in RunWorkerCompleted. A count of 0 is treated as already at 100%.
             If intCurrentPercent < intPercentComplete Then
                 bwList.ReportProgress(intCurrentPercent)
             End If
@@ -69,6 +68,14 @@ Public Class frmBW
     ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) _
     Handles bwList.RunWorkerCompleted
 
+        If e.Error IsNot Nothing Then
+            MessageBox.Show("The list could not be loaded: " & e.Error.Message)
+            Return
+        End If
+        If e.Cancelled Then
+            MessageBox.Show(lvItems2.RowCount.ToString & " items were added before the list was cancelled.")
+            Return
+        End If
         '// Set the percentage complete to 100
         If pbList.Value < 100 Then pbList.Value = 100
         '// Highlight the last item
@@ -96,7 +103,8 @@ Public Class frmBW
 
     Public Sub LoadList()
 
-        ' RunWorkerAsync throws if the worker is still busy, so a click during a run fails here.
+        ' A click while the worker is still busy is ignored, since RunWorkerAsync would throw.
+        If bwList.IsBusy Then Return
         lvItems2.Rows.Clear()
         '// Start working
         bwList.RunWorkerAsync()
