@@ -103,7 +103,8 @@ Public Class frmBackandRestore
                     ConStr = "Data Source=" + cboServerName.Text + ";Database=" + dbName + ";integrated security=True;"
                 Else
                     'SQL Server Account
-                    ConStr = "Data Source=" + cboServerName.Text + "; Initial Catalog=" + dbName + ";" + "user id=" + txtUserName.Text + ";password=" + txtPassword.Text + ";Integrated Security=false"
+                    Dim csb As New SqlConnectionStringBuilder With {.DataSource = cboServerName.Text, .InitialCatalog = dbName, .UserID = txtUserName.Text, .Password = txtPassword.Text, .IntegratedSecurity = False}
+                    ConStr = csb.ConnectionString
                 End If
                 con = New SqlConnection(ConStr)
                 lblStatus.Text = "Connected To Server"
@@ -181,7 +182,7 @@ Public Class frmBackandRestore
         cboBackupFile.Items.Clear()
 
         DBConnect("Master")
-        load_db_method()
+        If HasErrors = False Then load_db_method()
         If Directory.Exists(BackupFilePath) = True Then
             load_backup_files()
         Else
@@ -252,8 +253,9 @@ Public Class frmBackandRestore
                     " SET @LogicalNameLog=(SELECT LogicalName FROM @Table WHERE Type='L') " +
                     " SELECT @LogicalNameData,@LogicalNameLog" +
                     " ALTER DATABASE " + QuoteName(RestoreDatabaseTo) + " SET SINGLE_USER WITH ROLLBACK IMMEDIATE " +
-                    " RESTORE DATABASE " + QuoteName(RestoreDatabaseTo) + " FROM DISK = @Path WITH MOVE @LogicalNameData TO @DataFile, MOVE @LogicalNameLog TO @LogFile "
+                    " RESTORE DATABASE " + QuoteName(RestoreDatabaseTo) + " FROM DISK = @Path WITH MOVE @LogicalNameData TO @DataFile, MOVE @LogicalNameLog TO @LogFile, REPLACE "
         cmd = New SqlCommand(Query, con)
+        cmd.CommandTimeout = 0
         cmd.Parameters.AddWithValue("@RestoreFile", RestoreDBFileName)
         ' The restored files take the target database's name, e.g. restoring to Pay writes
         ' DataFilePath\Pay.mdf and DataFilePath\Pay.ldf.
@@ -350,6 +352,7 @@ Public Class frmBackandRestore
             Dim DF As String = H & F & D & M & Y
             Dim FileNamePath As String = "backup database " & QuoteName(cboDatabaseName.Text.Trim) & " to disk=@BackupFile"
             cmd = New SqlCommand(FileNamePath, con)
+            cmd.CommandTimeout = 0
             ' For example, location C:\Data and database Pay give C:\Data\Pay_<stamp>.bak. The
             ' same text is rebuilt for the success message.
             cmd.Parameters.AddWithValue("@BackupFile", txtBackupLocation.Text & "\" & cboDatabaseName.Text.Trim & "_" & DF & ".bak")
@@ -358,6 +361,7 @@ Public Class frmBackandRestore
             con.Close()
             ResponseString = "Database backup completed successfully" & vbNewLine & "You can find the backup file in " & txtBackupLocation.Text & "\" & cboDatabaseName.Text.Trim & "_" & DF & ".bak"
         Catch ex As Exception
+            If con.State = ConnectionState.Open Then con.Close()
             bwBackup.ReportProgress(1, ex.Message)
             ResponseString = "Database backup completed with Errors"
         End Try
