@@ -11,6 +11,12 @@ Public Class frmBanks
     ''' box is edited.
     ''' </summary>
     Dim bankname As String
+    ''' <summary>
+    ''' The Branch, BankCode and ShortName of the clicked row, used with bankname to find it.
+    ''' </summary>
+    Dim origBranch As String
+    Dim origBankCode As String
+    Dim origShortName As String
 
     Sub reload()
         Call Conn()
@@ -141,10 +147,10 @@ Public Class frmBanks
                 ' then sets it back to 1.
                 If chkDefault.Checked = True Then ChangeDefaultBank()
 
-                ' Rows are matched on the name captured when the row was clicked, not on the
-                ' edited text. This lets a rename reach the old row. Every row sharing that name
-                ' is updated.
-                cmd.CommandText = "Update [prp_Banks] set BankName = @BankName, Branch = @Branch, BankCode=@BankCode, ShortName=@ShortName, IsDefault=@IsDefault Where BankName =@BankName1"
+                ' Rows are matched on the values captured when the row was clicked, not on the
+                ' edited text. This lets a rename reach the old row. Only rows sharing all of
+                ' those values are updated.
+                cmd.CommandText = "Update [prp_Banks] set BankName = @BankName, Branch = @Branch, BankCode=@BankCode, ShortName=@ShortName, IsDefault=@IsDefault Where BankName =@BankName1 AND ISNULL(Branch,'') = @Branch1 AND BankCode = @BankCode1 AND ISNULL(ShortName,'') = @ShortName1"
 
                 cmd.CommandType = CommandType.Text
                 cmd.Connection = Conn
@@ -181,6 +187,9 @@ Public Class frmBanks
                 cmd.Parameters.Add(prmPrm(3))
                 cmd.Parameters.Add(prmPrm(4))
                 cmd.Parameters.Add(prmPrm(5))
+                cmd.Parameters.Add("@Branch1", SqlDbType.VarChar).Value = origBranch
+                cmd.Parameters.Add("@BankCode1", SqlDbType.VarChar).Value = origBankCode
+                cmd.Parameters.Add("@ShortName1", SqlDbType.VarChar).Value = origShortName
 
                 i = cmd.ExecuteNonQuery
 
@@ -207,6 +216,9 @@ Public Class frmBanks
 
             ' Kept apart from txtBankname so a rename can still find the stored row.
             bankname = ListView1.SelectedItems(0).SubItems(0).Text
+            origBranch = ListView1.SelectedItems(0).SubItems(1).Text
+            origBankCode = ListView1.SelectedItems(0).SubItems(2).Text
+            origShortName = ListView1.SelectedItems(0).SubItems(3).Text
 
             txtBankname.Text = ListView1.SelectedItems(0).SubItems(0).Text
             txtBranch.Text = ListView1.SelectedItems(0).SubItems(1).Text

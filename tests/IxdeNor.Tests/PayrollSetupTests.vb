@@ -190,6 +190,29 @@ Public Class PayrollSetupTests
     End Sub
 
     <Fact>
+    Public Sub EditingABankLeavesAnotherBankOfTheSameNameAsItWas()
+        Start.Database()
+        Open(Function() Forms.MDIPayRoll.BanksToolStripMenuItem,
+             Sub(f)
+                 Dim b = DirectCast(f, frmBanks)
+                 For Each branch In {"moi avenue", "kimathi street"}
+                     b.txtBankname.Text = "i8 twin bank"
+                     b.txtBranch.Text = branch
+                     b.txtBankCode.Text = "83"
+                     b.txtShortName.Text = "i8tb"
+                     b.btnSave.PerformClick()
+                 Next
+                 Click(b.ListView1, "I8 Twin Bank")
+                 b.txtBankCode.Text = "84"
+                 b.btnSave.PerformClick()
+                 f.Close()
+             End Sub)
+        Dim codes = Start.Query("SELECT BankCode FROM prp_Banks WHERE BankName='I8 Twin Bank' ORDER BY BankCode").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray()
+        Start.Query("DELETE FROM prp_Banks WHERE BankName='I8 Twin Bank'")
+        Assert.Equal({"83", "84"}, codes)
+    End Sub
+
+    <Fact>
     Public Sub ABankWithoutAShortNameIsNotSaved()
         Start.Database()
         Open(Function() Forms.MDIPayRoll.BanksToolStripMenuItem,
