@@ -17,6 +17,7 @@ Public Class frmCleanDatabase
         cmd.CommandText = "SELECT TableName, TableDescrition, CleanTable FROM prp_CleanTables where IsActive=1 order by TableDescrition ASC"
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
+        Try
         rd = cmd.ExecuteReader()
         If rd.HasRows Then
             While rd.Read()
@@ -36,6 +37,10 @@ Public Class frmCleanDatabase
         Else
             dgvCleanTables.Rows.Clear()
         End If
+        Finally
+            If rd IsNot Nothing Then rd.Close()
+            cmd.Connection.Close()
+        End Try
     End Sub
 
     Private Sub btnCleanDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCleanDatabase.Click
@@ -73,7 +78,9 @@ Public Class frmCleanDatabase
                         percentage = CInt(Fix(ProgressBar1.Value / ProgressBar1.Maximum * 100))
                         ' Text drawn through CreateGraphics is lost on the next repaint, which is
                         ' why Refresh runs first.
-                        ProgressBar1.CreateGraphics.DrawString(percentage.ToString + "%", New Font("Arial", CType(8.25, Single), FontStyle.Regular), Brushes.Black, New PointF(CSng(ProgressBar1.Width / 2 - 10), CSng(ProgressBar1.Height / 2 - 7)))
+                        Using g As Graphics = ProgressBar1.CreateGraphics(), f As New Font("Arial", CType(8.25, Single), FontStyle.Regular)
+                            g.DrawString(percentage.ToString + "%", f, Brushes.Black, New PointF(CSng(ProgressBar1.Width / 2 - 10), CSng(ProgressBar1.Height / 2 - 7)))
+                        End Using
                         ProgressBar1.Value += 1
                     End If
                 Next
