@@ -15,7 +15,9 @@ Public Class frmCompany
         SaveCompanyDetails()
         ' Once this is cleared, later saves from this form call UpdateCompanyDetails instead of
         ' SaveCompanyDetails.
-        AddCompany = False
+        If txtCompanyName.Text <> "" Then
+            AddCompany = False
+        End If
     End Sub
     Sub SaveCompanyDetails()
         ' With an empty name nothing is sent to the database and no message is shown.
@@ -219,7 +221,7 @@ Public Class frmCompany
         Dim ms As New MemoryStream()
         ' The image is stored in the format it was loaded in, for example PNG stays PNG.
         Me.PictureBox1.Image.Save(ms, PictureBox1.Image.RawFormat)
-        Dim data As Byte() = ms.GetBuffer()
+        Dim data As Byte() = ms.ToArray()
         Dim p As New SqlParameter("@photo", SqlDbType.Image)
         p.Value = data
         cmd.Parameters.Add(p)
@@ -259,7 +261,7 @@ Public Class frmCompany
                                                 )
 
             Dim stream As New MemoryStream(data)
-            PictureBox1.Image = System.Drawing.Image.FromStream(stream)
+            PictureBox1.Image = System.Drawing.Image.FromStream(New MemoryStream(data))
             PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
             stream.Close()
         End If
