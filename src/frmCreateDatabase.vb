@@ -28,7 +28,7 @@ Public Class frmCreateDatabase
 
         ' RunWorkerAsync throws if the worker is already busy.
         If Not bwGenerate.IsBusy Then
-            bwGenerate.RunWorkerAsync()
+            bwGenerate.RunWorkerAsync(txtDatabaseName.Text)
         End If
     End Sub
 
@@ -278,24 +278,25 @@ Public Class frmCreateDatabase
     Private Sub bwGenerate_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwGenerate.DoWork
         ReportProgressDB(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
-        CheckDB(txtDatabaseName.Text) 'drop db
+        Dim DBName As String = CStr(e.Argument)
+        CheckDB(DBName) 'drop db
 
 
         ReportProgressDB(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
-        CreateFunctions(txtDatabaseName.Text)
+        CreateFunctions(DBName)
 
         bwGenerate.ReportProgress(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
-        CreateTables(txtDatabaseName.Text) 'create [tables]
+        CreateTables(DBName) 'create [tables]
 
         bwGenerate.ReportProgress(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
-        CreateProcedures(txtDatabaseName.Text)
+        CreateProcedures(DBName)
 
         bwGenerate.ReportProgress(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
-        ImportTables(txtDatabaseName.Text)
+        ImportTables(DBName)
 
         bwGenerate.ReportProgress(1, vbCrLf & "- ---------------------- -" & vbCrLf)
 
