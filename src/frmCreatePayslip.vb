@@ -53,9 +53,12 @@ Public Class frmCreatePayslip
                     EmpNo = dr.Item("Id").ToString
                     EmpNames = dr.Item("Names").ToString
                     EmpBasicPay = dr.Item("BasicPay").ToString
-                    ' A NULL value becomes an empty string here, which cannot convert to Decimal;
-                    ' the exception ends the loop, leaving earlier rows and skipping the rest.
-                    EmpAllowances = dr.Item("TotalAllowances").ToString
+                    ' A NULL value is taken as no allowances, so the row is still listed.
+                    If IsDBNull(dr.Item("TotalAllowances")) Then
+                        EmpAllowances = 0
+                    Else
+                        EmpAllowances = dr.Item("TotalAllowances").ToString
+                    End If
                     ' For example, basic 30000 plus allowances 5000 gives 35000, shown with two
                     ' decimals.
                     EmpTotalEarnings = EmpBasicPay + EmpAllowances
@@ -71,6 +74,10 @@ Public Class frmCreatePayslip
             End If
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Critical, "System Error")
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
+            cmd.Dispose()
         End Try
     End Sub
 
