@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Public Class frmCurrencySettings
+    Private strMessages As String = ""
 
     Private Sub frmCurrencySettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CurrencySettings()
@@ -20,19 +21,20 @@ Public Class frmCurrencySettings
                     dgvCurrency.Rows(rownum).Cells("ID").Value = dr(0).ToString
                     dgvCurrency.Rows(rownum).Cells("CurrencyName").Value = dr(1).ToString
                     dgvCurrency.Rows(rownum).Cells("Code").Value = dr(2).ToString
-                    ' Rate is shown rounded to two decimals, so 1.2345 becomes 1.23, and that text
-                    ' is what gets saved back.
-                    dgvCurrency.Rows(rownum).Cells("Rate").Value = FormatNumber(dr(3).ToString, 2)
+                    ' Rate is shown as stored, and that text is what gets saved back.
+                    dgvCurrency.Rows(rownum).Cells("Rate").Value = dr(3).ToString
                 End While
-                Conn().Close()
             Else
 
             End If
+            dr.Close()
+            .Connection.Close()
         End With
     End Sub
 
     Private Sub btnok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnok.Click
 
+        strMessages = ""
         If dgvCurrency.RowCount > 0 Then
             For Each row As DataGridViewRow In dgvCurrency.Rows
                 ' Rows added in the grid have no ID and are sent with @RecNo 0.
@@ -63,11 +65,14 @@ Public Class frmCurrencySettings
                     ' Only the first column of the last row read is kept.
                     strError = Rdr(0).ToString
                 End While
+                If strError <> "" Then
+                    strMessages &= strError & vbNewLine
+                End If
                 ' The grid keeps an empty new-entry row at the end, so RowCount - 2 is the last
-                ' real row; the message and reload happen once, after it is saved. If that row has
+                ' real row; the collected messages and reload happen once, after it is saved. If that row has
                 ' no Code it is not saved, and neither happens.
                 If row.Index = dgvCurrency.RowCount - 2 Then
-                    MsgBox(strError, MsgBoxStyle.Information, "Currency Details")
+                    MsgBox(strMessages, MsgBoxStyle.Information, "Currency Details")
                     CurrencySettings()
                 End If
             Catch ex As Exception
