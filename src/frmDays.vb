@@ -20,7 +20,8 @@ Public Class frmDays
         If (CurrentEmployeeID > 0) Then
             If (Not String.IsNullOrEmpty(txtDaysAbsent.Text) And Not String.IsNullOrEmpty(frmProcessPayroll.txtBasicPay.Text)) Then
                 ' Zero days adds no deduction.
-                If CDbl(txtDaysAbsent.Text) > 0 Then
+                Dim vDaysEntered As Double
+                If Double.TryParse(txtDaysAbsent.Text, vDaysEntered) AndAlso vDaysEntered > 0 Then
                     Dim vAbsent As Decimal
                     Dim vdays As Integer = Date.DaysInMonth(cCurrentYear, cCurrentMonth)
                     Dim vTotalAbsentDays As Decimal = CDec(txtDaysAbsent.Text)
