@@ -188,8 +188,9 @@ Public Class frmDeductions
 
                 dgvDeductions.Rows(currentRow).Cells("CheckCounter").Value = CheckCounter
             End While
-            Conn.Close()
         End If
+        rd.Close()
+        cmd.Connection.Close()
     End Sub
 
     Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
@@ -198,10 +199,17 @@ Public Class frmDeductions
             Dim RecNo As Integer = CInt(dgvDeductions.Rows(dgvDeductions.CurrentRow.Index).Cells("DeductsID").Value)
             ' Unsaved rows have no ID and are not deleted.
             If RecNo > 0 Then
+                Dim rowCounter As String = CStr(dgvDeductions.Rows(dgvDeductions.CurrentRow.Index).Cells("CheckCounter").Value)
+                ' A deduction used by any loan or payslip is kept.
+                If Not String.IsNullOrEmpty(rowCounter) AndAlso CDbl(rowCounter) > 0 Then
+                    MsgBox("The Deduction cannot be Deleted", MsgBoxStyle.Critical, "Delete Error")
+                    Exit Sub
+                End If
                 If MsgBox("Are you sure you want to Delete Selected Deduction?" _
                           & vbNewLine & "-" & Caption, _
                                  MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Delete Deduction") = MsgBoxResult.Yes Then
                     Call DELETESELECTEDDETAILS("prp_CompanyDeducts", "CompanyDeductsID", RecNo)
+                    Call DELETESELECTEDDETAILS("prp_Emp_MonthlyDeduct", "CompanyDeductID", RecNo)
                     Call ListDeductions()
                 End If
             End If
@@ -214,7 +222,7 @@ Public Class frmDeductions
             Dim rowName As String = CStr(dgvDeductions.Rows(dgvDeductions.CurrentRow.Index).Cells("DeductName").Value)
             Dim rowCounter As String = CStr(dgvDeductions.Rows(dgvDeductions.CurrentRow.Index).Cells("CheckCounter").Value)
             ' A deduction used by any loan or payslip is kept.
-            If CDbl(rowCounter) > 0 Then
+            If Not String.IsNullOrEmpty(rowCounter) AndAlso CDbl(rowCounter) > 0 Then
                 MsgBox("The Deduction cannot be Deleted", MsgBoxStyle.Critical, "Delete Error")
                 Exit Sub
             End If
