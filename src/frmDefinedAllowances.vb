@@ -91,6 +91,7 @@ Public Class frmDefinedAllowances
     ''' Otherwise it only reloads the grid.
     ''' </summary>
     Private Sub bwDefinedDeductions_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwDefinedAllowances.DoWork
+        Me.Invoke(New MethodInvoker(Sub()
         cboDefinedAllowances.Enabled = False
         Panel1.Enabled = False
         Panel2.Enabled = False
@@ -100,6 +101,7 @@ Public Class frmDefinedAllowances
         Else
             GetEmployeeDefinedAllowances(dgvDefinedAllowances, cboDefinedAllowances.SelectedValue)
         End If
+                                    End Sub))
     End Sub
 
     Private Sub bwDefinedDeductions_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bwDefinedAllowances.ProgressChanged
@@ -169,6 +171,8 @@ Public Class frmDefinedAllowances
             ' Add All is enabled only while the allowance has no employees listed.
             btnAddAllEmployees.Enabled = False
         Else
+            reader.Close()
+            sql.Connection.Close()
             btnAddAllEmployees.Enabled = True
             lblTotal.Text = ""
             dgv.Rows.Clear()
@@ -194,10 +198,11 @@ Public Class frmDefinedAllowances
                     AddEmployeeDefinedAllowance(CompanyAllowancesNo, employeenum)
                 End While
             End If
-            mycmd.Connection.Close()
 
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & vbNewLine, MsgBoxStyle.OkOnly)
+        Finally
+            mycmd.Connection.Close()
         End Try
     End Sub
 
