@@ -195,6 +195,8 @@ Public Class frmDefinedDeductions
 
             Me.btnAddAllEmployees.Enabled = False
         Else
+            dr.Close()
+            cmd.Connection.Close()
             Me.btnAddAllEmployees.Enabled = True
             Me.lblTotal.Text = ""
             dgv.Rows.Clear()
@@ -202,6 +204,7 @@ Public Class frmDefinedDeductions
     End Sub
 
     Private Sub bwDefinedDeductions_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles bwDefinedDeductions.DoWork
+        Me.Invoke(New MethodInvoker(Sub()
         Me.cboDefinedDeductions.Enabled = False
         Me.Panel1.Enabled = False
         Me.Panel2.Enabled = False
@@ -214,6 +217,7 @@ Public Class frmDefinedDeductions
         Else
             GetEmployeeDefinedDeducts(Me.dgvDefinedDeductions, Me.cboDefinedDeductions.SelectedValue)
         End If
+                                    End Sub))
     End Sub
 
     Private Sub bwDefinedDeductions_ProgressChanged(sender As System.Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles bwDefinedDeductions.ProgressChanged
@@ -244,16 +248,21 @@ Public Class frmDefinedDeductions
 
         Try
             reader = cmd2.ExecuteReader()
+            Dim EmployeeNos As New System.Collections.Generic.List(Of Integer)
             If reader.HasRows Then
                 While reader.Read()
                     EmployeeNo = reader("Id").ToString
-
-                    ' Employees who already have this deduction each raise the "Already Exists"
-                    ' message, even in bulk mode.
-                    AddEmployeeDefinedDeduction(CompanyDeductsNo, EmployeeNo)
+                    EmployeeNos.Add(EmployeeNo)
                 End While
             Else
             End If
+            reader.Close()
+
+            For Each EmployeeNo In EmployeeNos
+                ' Employees who already have this deduction each raise the "Already Exists"
+                ' message, even in bulk mode.
+                AddEmployeeDefinedDeduction(CompanyDeductsNo, EmployeeNo)
+            Next
 
             cmd2.Connection.Close()
 
