@@ -24,10 +24,11 @@ Public Class frmDepartments
                 dgvDeparts.Rows(n).Cells("DeptNo").Value = dr(0).ToString
                 dgvDeparts.Rows(n).Cells("DeptName").Value = dr(1).ToString
             Loop
-            Conn.Close()
         Else
             dgvDeparts.Rows.Clear()
         End If
+        dr.Close()
+        cmd.Connection.Close()
     End Sub
 
     Private Sub btnok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnok.Click
