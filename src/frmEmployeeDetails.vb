@@ -201,6 +201,8 @@ Public Class frmEmployeeDetails
                 Me.llBankDetails.Visible = True
 
             Else
+                dtr.Close()
+                cmd.Connection.Close()
                 Me.llBankDetails.Visible = False
             End If
 
