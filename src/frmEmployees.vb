@@ -29,9 +29,13 @@ Public Class frmEmployees
             MyCommand = New SqlCommand("GetAllEmployees", ModConnect.Conn)
             MyCommand.CommandType = CommandType.StoredProcedure
 
-            dr = MyCommand.ExecuteReader()
-            DisplayEmployees(lstvEmployees, dr)
-            ModConnect.Conn.Close()
+            Try
+                dr = MyCommand.ExecuteReader()
+                DisplayEmployees(lstvEmployees, dr)
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                MyCommand.Connection.Close()
+            End Try
         End If
     End Sub
 
@@ -89,6 +93,7 @@ Public Class frmEmployees
     End Sub
 
     Private Sub lstvEmployees_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstvEmployees.MouseDoubleClick
+        frmStatus = "Edit"
         Call LoadRecordtoEdit()
     End Sub
 
