@@ -185,6 +185,7 @@ Public Class frmExportOptions
         cboSaveAsType.Enabled = IsEnabled
         cboPeriodFormat.Enabled = IsEnabled
         txtDataRowStart.Enabled = IsEnabled
+        txtDataColStart.Enabled = IsEnabled
         txtEmployerCode.Enabled = IsEnabled
         txtHeaderColStart.Enabled = IsEnabled
         txtHeaderRowStart.Enabled = IsEnabled
