@@ -134,6 +134,13 @@ Public Class frmGeneratePayroll
                     bwGenerate.RunWorkerAsync()
                 End If
 
+            Else
+                btnGenerate.Text = "Preview"
+                AcceptButton = btnCancel
+                btnSave.Enabled = True
+                btnCancel.Enabled = True
+                Panel1.Enabled = True
+                Panel2.Enabled = True
             End If
         Else
             If bwGenerate.WorkerSupportsCancellation Then
@@ -269,7 +276,7 @@ Public Class frmGeneratePayroll
         PayeTax = FormatNumber(CalculatePAYE(Taxable, PersonalRelief), 2)
         TotalDeductsTaxable = (TotalPreTaxDeductions + TotalNonPreTaxDeductions) + PayeTax
         '---------------------------------------------------------------------------------------------------------------
-        row.Cells("TotalEarnings").Value = BasicPayment
+        row.Cells("TotalEarnings").Value = BasicPayment + OtherIncome
         row.Cells("Statutory").Value = TotalDeductions
         row.Cells("Statutory").ToolTipText = "Total Pretax = " & StatutoryPreTaxDeduction & vbCrLf & "Total Non-Pretax = " & StatutoryNonPreTaxDeduction
         row.Cells("Non_Statutory").Value = NonStatutoryDeduction
@@ -279,7 +286,7 @@ Public Class frmGeneratePayroll
         row.Cells("T_Deduct").Value = TotalDeductsTaxable
         row.Cells("PretaxDeduct").Value = NonStatutoryPreTaxDeduction + StatutoryPreTaxDeduction
         row.Cells("NetPay").Value = FormatNumber(((BasicPayment + OtherIncome) - TotalDeductsTaxable), 2)
-        row.Cells("NetPay").ToolTipText = "Net Pay" & vbCrLf & (BasicPayment - TotalDeductsTaxable)
+        row.Cells("NetPay").ToolTipText = "Net Pay" & vbCrLf & ((BasicPayment + OtherIncome) - TotalDeductsTaxable)
         row.Cells("NSSF").Value = CalculateEmployeeNSSF(BasicPayment, 1)
 
         Dim PayrollCommand As New SqlClient.SqlCommand
@@ -395,7 +402,12 @@ Public Class frmGeneratePayroll
             Row.Cells("NonStatutoryDeductions").Value = TotalDeductsNonTax
             Row.Cells("PAYE").Value = PayeTax & " - " & Taxable
             Row.Cells("NetPay").Value = BasicPayment - TotalDeductsTaxable
-            Dim iCell As Integer = dgvEmpPayroll.Columns.Add("TotalDeductions", "TotalDeductions")
+            Dim iCell As Integer
+            If dgvEmpPayroll.Columns.Contains("TotalDeductions") Then
+                iCell = dgvEmpPayroll.Columns("TotalDeductions").Index
+            Else
+                iCell = dgvEmpPayroll.Columns.Add("TotalDeductions", "TotalDeductions")
+            End If
 
             Row.Cells(iCell).Value = TotalDeductsTaxable
         Next Row
@@ -580,11 +592,13 @@ Public Class frmGeneratePayroll
 
 
     Public Function TotalStatutoryDeductsPreTax(ByVal EmpID As Integer, ByVal BasicPay As Decimal) As Decimal
+        Dim cmd As New SqlClient.SqlCommand
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Dim StatutoryDeductsPreTax As Integer = 0
         Dim StatutoryDeductsPreTaxSUM As Integer = 0
 
         SQLText = "SELECT CompanyDeductName, (CompanyDeductAmt) as DeductAmt FROM dbo.prp_CompanyDeducts WHERE dbo.prp_CompanyDeducts.IsStatutory = 1 AND dbo.prp_CompanyDeducts.IsPreTax = 1"
-        cmdString(SQLText)
+        cmd.CommandText = SQLText
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
         dr = cmd.ExecuteReader
@@ -635,10 +649,8 @@ Public Class frmGeneratePayroll
                         StatutoryDeductsNonPreTax = TotalNHIF(BasicPay)
                     ElseIf dr.Item("CompanyDeductName").ToString = "NSSF" Then
                         StatutoryDeductsNonPreTax = NSSFRates(BasicPay, 0)
-                        ' Each NSSF row also shows the rate in a message box and calls the
-                        ' NSSFRates procedure a second time. Processing waits until the box is
-                        ' dismissed.
-                        MsgBox(NSSFRates(BasicPay, 0))
+                        ' Each NSSF row also writes the rate to the debug output.
+                        System.Diagnostics.Debug.WriteLine(StatutoryDeductsNonPreTax)
                     Else
                         StatutoryDeductsNonPreTax = dr.Item("DeductAmt").ToString
                     End If
@@ -890,19 +902,15 @@ Public Class frmGeneratePayroll
 
     Private Sub bwGenerate_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) _
        Handles bwGenerate.DoWork
-        btnTaskCancel.Enabled = True
-        Panel2.Enabled = False
-        dgvEmpPayroll.Enabled = False
         ' This runs DELETESELECTEDDETAILS on the current-period payslip, deduction and allowance
         ' rows of every in-active employee. It does so before each Preview or Save run, without
         ' asking and without a message.
-        CheckEmployeePayslips(True, False)
+        Me.Invoke(New MethodInvoker(AddressOf PrepareGenerateRun))
         Try
             RecNum = 0
             ' Maximum is the number of checked rows, but RecNum counts every row visited, checked
             ' or not. The progress handler clamps with Math.Min: with 10 rows and 4 checked,
             ' Maximum is 4, the last report is 10, and the bar stays at 4.
-            pbGenerate.Maximum = TotalEmpPaySlips
             If chkCheckAll.Checked = 1 Then
                 If SavePayslips = True Then
                 End If
@@ -916,13 +924,13 @@ Public Class frmGeneratePayroll
                 End If
                 If row.Cells("GeneratePay").Value = True Then
                     If SavePayslips = False Then
-                        GeneratePaySlips(DataGridView1, row)
+                        Me.Invoke(New SetDataRow(AddressOf GenerateRowPaySlip), New Object() {row})
                         ' Each processed row waits 500 ms, so 200 checked rows take at least 100
                         ' seconds on top of the calculation time.
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Generated")
                     Else
-                        SaveEmployeePaySlipsMonthly(DataGridView1, row)
+                        Me.Invoke(New SetDataRow(AddressOf SaveRowPaySlip), New Object() {row})
                         System.Threading.Thread.Sleep(500)
                         bwGenerate.ReportProgress(RecNum, "Saved")
                     End If
@@ -930,11 +938,27 @@ Public Class frmGeneratePayroll
 
             Next row
         Catch ex As Exception
-            ' Exceptions inside the Try end here with a message box, and the worker then finishes
-            ' normally, so RunWorkerCompleted reports Done. Only failures in the lines before the
-            ' Try reach e.Error.
+            ' Exceptions inside the Try end here with a message box and are thrown again, so
+            ' they reach e.Error and RunWorkerCompleted reports the error.
             MsgBox(ex.ToString)
+            Throw
         End Try
+    End Sub
+
+    Private Sub PrepareGenerateRun()
+        btnTaskCancel.Enabled = True
+        Panel2.Enabled = False
+        dgvEmpPayroll.Enabled = False
+        CheckEmployeePayslips(True, False)
+        pbGenerate.Maximum = TotalEmpPaySlips
+    End Sub
+
+    Private Sub GenerateRowPaySlip(ByVal row As DataGridViewRow)
+        GeneratePaySlips(DataGridView1, row)
+    End Sub
+
+    Private Sub SaveRowPaySlip(ByVal row As DataGridViewRow)
+        SaveEmployeePaySlipsMonthly(DataGridView1, row)
     End Sub
 
     Private Sub bwGenerate_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bwGenerate.ProgressChanged
@@ -991,7 +1015,9 @@ Public Class frmGeneratePayroll
         chkCheckAll.Enabled = True
         ' PretaxDeduct stays filled but is hidden after every run.
         DataGridView1.Columns("PretaxDeduct").Visible = False
-        MsgBox("Process has Completed Successfully", MsgBoxStyle.Information, "Generate Payroll")
+        If e.Error Is Nothing Then
+            MsgBox("Process has Completed Successfully", MsgBoxStyle.Information, "Generate Payroll")
+        End If
     End Sub
 
     ''' <summary>
@@ -1571,10 +1597,14 @@ Public Class frmGeneratePayroll
         End If
     End Sub
 
-    Private Sub bwLoad_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
+    Private Sub PrepareLoadRun()
         Panel1.Enabled = False
         dgvEmpPayroll.Enabled = False
         CheckEmployeePayslips(False, False)
+    End Sub
+
+    Private Sub bwLoad_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwLoad.DoWork
+        Me.Invoke(New MethodInvoker(AddressOf PrepareLoadRun))
         Dim Row As DataGridViewRow = Nothing
         Dim iTotal As Integer = 0
         ' Threshold to reduce stress on the update function
