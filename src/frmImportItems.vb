@@ -10,6 +10,7 @@ Public Class frmImportItems
     Dim fullresult As New System.Data.DataSet
     Dim TaskName As String = ""
     Dim msg As String = ""
+    Dim LogProcess As Process = Nothing
     Dim LogFileName As String = "log" & "-" & FormatDateTime(Today, DateFormat.ShortDate) & ".txt"
 
     Private Sub frmImportItems_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -88,9 +89,9 @@ Public Class frmImportItems
         TaskName = "Import"
         btnClose.Text = "Cancel"
         ProgressBar1.Value = 0
-        ' Row indexes run from 0 to RowCount - 1. With an empty grid this is -1, and ProgressBar
-        ' rejects a negative Maximum.
-        ProgressBar1.Maximum = GridView1.RowCount - 1
+        ' Row indexes run from 0 to RowCount - 1. With an empty grid this would be -1, and ProgressBar
+        ' rejects a negative Maximum, so it is held at 0.
+        ProgressBar1.Maximum = Math.Max(GridView1.RowCount - 1, 0)
         BackgroundWorker1.RunWorkerAsync(1000)
 
     End Sub
@@ -138,17 +139,19 @@ Public Class frmImportItems
                     Dim celldata As String
                     Dim i As Integer
 
-                    ' Every running notepad process is ended, not only one showing the log. The
-                    ' log is then deleted so each import starts a new file.
+                    ' Only the notepad process opened by the last run to show the log is ended.
+                    ' The log is then deleted so each import starts a new file.
                     If My.Computer.FileSystem.FileExists(App_Path() & "log.txt") = True Then
                         Dim myProcesses() As System.Diagnostics.Process = Process.GetProcessesByName("notepad")
                         Dim p As Process
                         For Each p In myProcesses
-                            p.Kill()
+                            If LogProcess IsNot Nothing AndAlso Not LogProcess.HasExited AndAlso p.Id = LogProcess.Id Then
+                                p.Kill()
+                            End If
                         Next
                         My.Computer.FileSystem.DeleteFile(App_Path() & "log.txt")
                     End If
-                    If GridView1.Rows.Count < 0 Then
+                    If GridView1.Rows.Count = 0 Then
                         MsgBox("Please select the Excel file to import.")
                         Exit Sub
                     End If
@@ -354,6 +357,7 @@ Public Class frmImportItems
                     Next
 
                 Catch ex As Exception
+                    msg = "Import Process Stopped with Errors: " & ex.Message
                     MsgBox(ex.Message)
                     Exit Sub
                 End Try
@@ -379,6 +383,6 @@ Public Class frmImportItems
         EnterLog(msg)
         MsgBox(msg, MsgBoxStyle.Information, "Import Items")
         ' The log is opened after every run, including a cancelled one.
-        Process.Start(App_Path() & "log.txt")
+        LogProcess = Process.Start(App_Path() & "log.txt")
     End Sub
 End Class
