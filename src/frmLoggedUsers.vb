@@ -37,10 +37,11 @@ Public Class frmLoggedUsers
                 Me.dgvLoggedUsers.Rows(n).Cells("OtherNames").Value = dr("OtherNames").ToString
                 UsersNum += 1
             Loop
-            Conn.Close()
         Else
 
         End If
+        dr.Close()
+        cmmd.Connection.Close()
         ' With no rows the label reads "0 Logged User(s)".
         lblRecords.Text = UsersNum & " Logged User(s)"
     End Sub
