@@ -83,6 +83,8 @@ Public Class frmManageEmployees
         Else
             dgv.Rows.Clear()
         End If
+        sqlDR.Close()
+        sqlCmd.Connection.Close()
         dgv.Visible = True
         dgvEmployees.Visible = True
         ' Closes the processing form if one is showing once the list is filled.
@@ -125,7 +127,7 @@ Public Class frmManageEmployees
 
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
         Dim NewEmpNo As Integer
-        If dgvEmployees.Rows.Count > 0 Then
+        If dgvEmployees.Rows.Count > 0 AndAlso dgvEmployees.CurrentRow IsNot Nothing Then
             ' The hidden IDs cell holds the database Id. The edit and delete actions act only on a
             ' value above 0.
             NewEmpNo = dgvEmployees.Rows(dgvEmployees.CurrentRow.Index).Cells("IDs").Value
@@ -168,7 +170,7 @@ Public Class frmManageEmployees
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         Dim EmpName As String
         Dim EmpNo As Integer
-        If dgvEmployees.Rows.Count > 0 Then
+        If dgvEmployees.Rows.Count > 0 AndAlso dgvEmployees.CurrentRow IsNot Nothing Then
             EmpNo = dgvEmployees.Rows(dgvEmployees.CurrentRow.Index).Cells("IDs").Value
             EmpName = dgvEmployees.Rows(dgvEmployees.CurrentRow.Index).Cells("Namess").Value
             If EmpNo > 0 Then
@@ -225,8 +227,8 @@ Public Class frmManageEmployees
         Dim sqlDR As SqlClient.SqlDataReader = Nothing
         Dim X As Integer = 0
         Dim y As Integer = 0
-        MDIPayRoll.ToolStrip1.Enabled = False
-        MDIPayRoll.MenuStrip1.Enabled = False
+        Me.Invoke(New MethodInvoker(Sub() MDIPayRoll.ToolStrip1.Enabled = False))
+        Me.Invoke(New MethodInvoker(Sub() MDIPayRoll.MenuStrip1.Enabled = False))
         SQLText = "ListEmployee"
         sqlCmd.CommandText = SQLText
         sqlCmd.CommandType = System.Data.CommandType.StoredProcedure
@@ -289,6 +291,9 @@ Public Class frmManageEmployees
             End If
         Catch ex As Exception
             MsgBox(ex.Message, vbCritical)
+        Finally
+            If sqlDR IsNot Nothing Then sqlDR.Close()
+            sqlCmd.Connection.Close()
         End Try
     End Sub
     ''' <summary>
