@@ -50,6 +50,7 @@ Public Class frmManageLoans
         cmd.Parameters.AddWithValue("@LoanScheduleID", LoanScheduleID)
         cmd.Parameters.AddWithValue("@EmployeeName", EmpName)
         cmd.Parameters.AddWithValue("@FilterBy", FilterBy)
+        Try
         dr = cmd.ExecuteReader
 
         If dr.HasRows Then
@@ -84,6 +85,10 @@ Public Class frmManageLoans
             btnEdit.Enabled = False
             dgv.Rows.Clear()
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If cmd.Connection IsNot Nothing Then cmd.Connection.Close()
+        End Try
         ' This leaves no row current, so the user must click a loan before Post, Edit or View
         ' acts.
         dgv.CurrentCell = Nothing
