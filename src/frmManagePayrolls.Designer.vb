@@ -76,6 +76,7 @@ Partial Class frmManagePayrolls
         '
         Me.PayMonth.HeaderText = "Month"
         Me.PayMonth.Name = "PayMonth"
+        Me.PayMonth.ReadOnly = True
         '
         'IsClosed
         '
