@@ -17,9 +17,9 @@ Public Class frmManagePayrolls
     ''' </summary>
     Public Sub LoadPayrolls(ByRef dgv As DataGridView)
         dgv.Rows.Clear()
+        Dim cmd As New SqlClient.SqlCommand
+        Dim rs As SqlClient.SqlDataReader = Nothing
         Try
-            Dim cmd As New SqlClient.SqlCommand
-            Dim rs As SqlClient.SqlDataReader = Nothing
             Dim row As Integer
 
             ' Bit columns are turned into the text 'True' or 'False' for the check box columns and
@@ -48,6 +48,9 @@ Public Class frmManagePayrolls
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If rs IsNot Nothing Then rs.Close()
+            If cmd.Connection IsNot Nothing Then cmd.Connection.Close()
         End Try
         ' With no current cell, CurrentRow is Nothing, so the menu actions do nothing until the
         ' user picks a row again.
