@@ -25,7 +25,7 @@ Public Class frmPDFPayslips
 
                 ' If no employee matches this number, nothing is generated and no message is
                 ' shown.
-                If GetValueID("prp_employees", "EmployeeNo", "Id", frmPayrollReports.cboSearchValue.Text) > 0 Then
+                If HasPDFErrors = False AndAlso GetValueID("prp_employees", "EmployeeNo", "Id", frmPayrollReports.cboSearchValue.Text) > 0 Then
                     PDFPayslip(GetValueID("prp_employees", "EmployeeNo", "Id", frmPayrollReports.cboSearchValue.Text), GetPayrollID(CInt(frmPayrollReports.cboMonth.SelectedValue), CInt(frmPayrollReports.cboYear.SelectedValue)), "PayRoll\Payslips", "", "", frmPayrollReports.cboMonth.Text, frmPayrollReports.cboSearchValue.Text)
                 End If
             Else
@@ -46,7 +46,7 @@ Public Class frmPDFPayslips
                             ' Column 0 of each row is the employee id passed to PDFPayslip.
                             PDFPayslip(CInt(readReport.Item(0).ToString), GetPayrollID(CInt(frmPayrollReports.cboMonth.SelectedValue), CInt(frmPayrollReports.cboYear.SelectedValue)), "PayRoll\Payslips", "", "", frmPayrollReports.cboMonth.Text, EmpName)
                         Else
-                            Exit Sub
+                            Exit While
                         End If
                         lblTasks.Text = cnt & " PDF Payslips have been Generated Successfully"
                     End While
@@ -54,6 +54,7 @@ Public Class frmPDFPayslips
                 Else
                     MsgBox("No Records Found")
                 End If
+                readReport.Close() : cmdReport.Connection.Close()
 
             End If
 
