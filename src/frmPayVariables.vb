@@ -120,6 +120,9 @@ Public Class frmPayVariables
             comm.Connection.Close()
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & vbNewLine)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            comm.Connection.Close()
         End Try
 
     End Sub
@@ -132,9 +135,8 @@ Public Class frmPayVariables
         AddEmployeeOnDemandDeductions(EmployeeNums)
     End Sub
     Public Sub AddEmployeeOnDemandDeductions(ByVal EmployeeNums As Integer)
-        ' The existence check receives employee, month and year only. The selected deduction is
-        ' not passed to it.
-        If Not CheckPayVariableExists("prp_OnDemandDeductions", "EmpNo", EmployeeNums, cboMonth.SelectedValue, cboYear.SelectedValue) Then
+        ' The existence check receives employee, month, year and the selected deduction.
+        If Not OnDemandDeductionExists(EmployeeNums, cboMonth.SelectedValue, cboYear.SelectedValue, cboDeductions.SelectedValue) Then
             Dim sSQL As String
             Dim comm As SqlCommand
             Dim dr As SqlDataReader = Nothing
@@ -160,12 +162,28 @@ Public Class frmPayVariables
                 MsgBox("Employee Pay Variable Updated", MsgBoxStyle.Information, "Pay Variables")
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message & vbNewLine)
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                comm.Connection.Close()
             End Try
 
         Else
             MsgBox("Employee Pay Variable Already Exists", MsgBoxStyle.Critical, "Pay Variables Error")
         End If
     End Sub
+    Private Function OnDemandDeductionExists(ByVal EmpNo As Integer, ByVal PayMonth As Integer, ByVal PayYear As Integer, ByVal DeductNum As Integer) As Boolean
+        Dim comm As New SqlCommand("SELECT COUNT(*) FROM prp_OnDemandDeductions WHERE EmpNo=@EmpNo AND PayMonth=@PayMonth AND PayYear=@PayYear AND DeductNum=@DeductNum", Conn())
+        comm.CommandType = CommandType.Text
+        comm.Parameters.AddWithValue("@EmpNo", EmpNo)
+        comm.Parameters.AddWithValue("@PayMonth", PayMonth)
+        comm.Parameters.AddWithValue("@PayYear", PayYear)
+        comm.Parameters.AddWithValue("@DeductNum", DeductNum)
+        Try
+            Return CInt(comm.ExecuteScalar()) > 0
+        Finally
+            comm.Connection.Close()
+        End Try
+    End Function
     Public Sub GetEmployeeOnDemandDeductions(ByRef dgv As DataGridView, ByVal PayMonth As Integer, ByVal PayYear As Integer, ByVal DeductNum As Integer)
         Dim comm0 As SqlCommand
         Dim dr As SqlDataReader = Nothing
@@ -215,6 +233,8 @@ Public Class frmPayVariables
             ' An empty result clears the total label.
             lblTotal.Text = ""
         End If
+        dr.Close()
+        comm0.Connection.Close()
 
     End Sub
 

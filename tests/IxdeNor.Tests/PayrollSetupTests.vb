@@ -352,7 +352,7 @@ Public Class PayrollSetupTests
     <Fact>
     Public Sub OnDemandDeductionsAreFilteredByMonthYearAndDeductionAddedAndUpdated()
         Start.Database()
-        Dim neema As String = Nothing, deduction As String = Nothing
+        Dim neema As String = Nothing, deduction As String = Nothing, canteen As String = Nothing
         Dim added As String = Nothing, updated As String = Nothing, filteredOut As String = Nothing
         Open(Function() Forms.MDIPayRoll.PayVariablesToolStripMenuItem,
              Sub(f)
@@ -370,6 +370,9 @@ Public Class PayrollSetupTests
                  updated = Listed(g, "Amount_1", "OnDemandNotes", "IsApproved") & " " & p.lblTotal.Text
                  Forms.frmSearchEmployee.Dispose() ' so that Ui hands the next search dialog over too
                  p.btnAddEmployee.PerformClick()
+                 Forms.frmSearchEmployee.Dispose()
+                 p.cboDeductions.SelectedValue = CInt(canteen)
+                 p.btnAddEmployee.PerformClick()
                  p.cboDeductions.SelectedValue = 0
                  filteredOut = g.Rows.Count & " " & p.btnAddEmployee.Enabled & p.btnUpdate.Enabled
                  p.btncancel.PerformClick()
@@ -378,11 +381,13 @@ Public Class PayrollSetupTests
                         neema = AddEmployee("i8PV1", "neema")
                         Start.Query("INSERT INTO prp_CompanyDeducts (CompanyDeductName, OnDemand) VALUES ('i8 Uniform Recovery', 1)")
                         deduction = Stored("SELECT CompanyDeductsID FROM prp_CompanyDeducts WHERE CompanyDeductName='i8 Uniform Recovery'")
+                        Start.Query("INSERT INTO prp_CompanyDeducts (CompanyDeductName, OnDemand) VALUES ('i8 Canteen Bill', 1)")
+                        canteen = Stored("SELECT CompanyDeductsID FROM prp_CompanyDeducts WHERE CompanyDeductName='i8 Canteen Bill'")
                     End Sub)
         Assert.Equal(neema & ",Test Neema Eight,0.00", added)
         Assert.Equal("1,200.00,boots,True Total Amount : 1,200.00", updated)
         Assert.Equal("0 FalseFalse", filteredOut)
-        Assert.Equal({"Employee Pay Variable Updated", "On Demand Deductions details have been Updated", "Employee Pay Variable Already Exists"}, Ui.Messages)
+        Assert.Equal({"Employee Pay Variable Updated", "On Demand Deductions details have been Updated", "Employee Pay Variable Already Exists", "Employee Pay Variable Updated"}, Ui.Messages)
         Dim t = Start.Query("SELECT TotalAmt, OnDemandNotes, IsApproved, PayMonth, PayYear FROM prp_OnDemandDeductions WHERE EmpNo=@p0 AND DeductNum=@p1", neema, deduction)
         Assert.Equal({"1200.00", "boots", "1", Now.Month.ToString(), Now.Year.ToString()}, t.Rows(0).ItemArray.Select(Function(v) v.ToString()))
     End Sub
