@@ -189,7 +189,7 @@ Public Class frmPayrollReports
         Me.btnPreview.Enabled = True
         Me.btnExport.Enabled = False
         Me.btnpdf.Enabled = False
-        Me.btnSendEmails.Enabled = True
+        Me.btnSendEmails.Enabled = False
         Me.cboMonth.Enabled = True
 
 
@@ -444,7 +444,7 @@ Public Class frmPayrollReports
                 cmd.CommandType = CommandType.StoredProcedure
                 cmd.Connection = Conn()
                 cmd.Parameters.AddWithValue("@PayrollID", GetPayrollID(Me.cboMonth.SelectedValue, Me.cboYear.SelectedValue))
-                dr = cmd.ExecuteReader()
+                dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
                 i = 0
                 If dr.HasRows Then
 
@@ -454,6 +454,7 @@ Public Class frmPayrollReports
                 Else
                     MsgBox("No Records Found")
                 End If
+                dr.Close()
 
             End If
 
