@@ -72,13 +72,15 @@ Partial Public Class frmProcessPayroll
 
                 End While
 
-                Conn.Close()
             Else
                 dgvNonStatutoryDeducts.Rows.Clear()
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
         End Try
 
     End Sub
@@ -99,7 +101,8 @@ Partial Public Class frmProcessPayroll
         cmd.Connection = Conn()
 
         cmd.Parameters.AddWithValue("@EmpNo", EmpID)
-        dr = cmd.ExecuteReader()
+        Try
+            dr = cmd.ExecuteReader()
 
         If dr.HasRows Then
 
@@ -118,10 +121,13 @@ Partial Public Class frmProcessPayroll
                 dgvNonStatutoryDeducts.Rows(DeductID).Cells("IsLoan").Value = dr("IsLoan").ToString
             End While
 
-            Conn.Close()
         Else
             dgvNonStatutoryDeducts.Rows.Clear()
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -159,10 +165,11 @@ Partial Public Class frmProcessPayroll
 
             End While
 
-            Conn.Close()
         Else
             dgvNonStatutoryDeducts.Rows.Clear()
         End If
+        dr.Close()
+        cmd.Connection.Close()
 
     End Sub
     ''' <summary>
@@ -199,10 +206,11 @@ Partial Public Class frmProcessPayroll
 
             End While
 
-            Conn.Close()
         Else
             NewPayslip = True
         End If
+        dr.Close()
+        cmd.Connection.Close()
 
         Return NewPayslip
 
@@ -239,8 +247,9 @@ Partial Public Class frmProcessPayroll
 
             End While
 
-            Conn.Close()
         End If
+        dr.Close()
+        cmd.Connection.Close()
 
 
     End Sub
@@ -365,11 +374,11 @@ Partial Public Class frmProcessPayroll
 
             If dgvNonStatutoryDeducts.Rows.Count > 0 Then
                 For Each row1 As DataGridViewRow In dgvNonStatutoryDeducts.Rows
-                    ' On update, only rows with an ID and a positive amount are written to the
-                    ' payslip, while AddPaySlip writes every row that has an ID. The employee's
+                    ' On update, only rows with an ID and an amount of zero or more are written to
+                    ' the payslip, while AddPaySlip writes every row that has an ID. The employee's
                     ' standing deductions below are still updated for every row with an ID, zero
                     ' amounts included.
-                    If (CStr(row1.Cells(0).Value) <> "") And (row1.Cells(3).Value > 0) And (CStr(row1.Cells(3).Value) <> "") Then
+                    If (CStr(row1.Cells(0).Value) <> "") And (row1.Cells(3).Value >= 0) And (CStr(row1.Cells(3).Value) <> "") Then
                         UpdatecPaySlipNonStatutoryDeductions(PaySlipID, row1)
                     End If
                 Next
@@ -487,11 +496,11 @@ Partial Public Class frmProcessPayroll
             dr = cmd.ExecuteReader()
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "System Error")
-
+            Throw
+        Finally
+            cmd.Connection.Close()
         End Try
 
-        Conn.Close()
     End Sub
     ''' <summary>
     ''' Writes one non-statutory grid row to the payslip through the same procedure that statutory
@@ -516,11 +525,11 @@ Partial Public Class frmProcessPayroll
             dr = cmd.ExecuteReader()
 
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.Critical, "System Error")
-
+            Throw
+        Finally
+            cmd.Connection.Close()
         End Try
 
-        Conn.Close()
     End Sub
     ''' <summary>
     ''' Saves one grid row to the employee's standing deductions and, for loan rows, also updates
