@@ -245,8 +245,9 @@ Partial Public Class frmProcessPayroll
                 txtOvertime.Text = dr2("OtherIncome").ToString()
                 txtDaysAbsent.Text = dr2("PaySlipDaysAbsent").ToString()
             Loop
-            Conn.Close()
         End If
+        dr2.Close()
+        Command2.Connection.Close()
 
 
     End Sub
@@ -424,11 +425,11 @@ Partial Public Class frmProcessPayroll
 
             Band1Amt = Band1Length * Percentage1
             If BasicPay - Band1Length > Band2Length Then
-                Band2amt = Percentage2 * (Band2Length - Band1Length)
+                Band2amt = Percentage2 * Band2Length
                 If BasicPay - (Band1Length + Band2Length) > Band3Length Then
-                    Band3amt = Percentage3 * (Band3Length - Band2Length)
+                    Band3amt = Percentage3 * Band3Length
                     If BasicPay - (Band1Length + Band2Length + Band3Length) > Band4Length Then
-                        Band4amt = Percentage4 * (Band4Length - Band3Length)
+                        Band4amt = Percentage4 * Band4Length
                         'fifth step
                         If BasicPay - (Band1Length + Band2Length + Band3Length + Band4Length) > Band5Length Then
                             Band5amt = (BasicPay - 42782) * Percentage5
@@ -517,10 +518,11 @@ Partial Public Class frmProcessPayroll
                 End If
 
             Loop
-            Conn.Close()
         Else
 
         End If
+        dr2.Close()
+        Command2.Connection.Close()
     End Sub
     ''' <summary>
     ''' The lookup uses the current period and EmployeeNum.
@@ -564,10 +566,11 @@ Partial Public Class frmProcessPayroll
                 End If
 
             Loop
-            Conn.Close()
         Else
 
         End If
+        dr2.Close()
+        Command2.Connection.Close()
 
 
     End Sub
