@@ -11,17 +11,18 @@ Partial Public Class frmProcessPayroll
         Dim Cmd As New SqlCommand
         Dim Rs As SqlDataReader = Nothing
 
-        ' Month and year are each compared on their own against the current period, and only
+        ' A schedule is due once its start year and month are on or before the current period, and only
         ' posted schedules with a balance left after all payments, posted or not, are returned.
         Cmd.CommandText = "SELECT * FROM dbo.prp_LoanSchedules " _
-                        & "WHERE StartMonth<=@StartMonth AND StartYear<=@StartYear " _
-                        & "AND EmployeeNo=@EmployeeNo and LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
+                        & "WHERE (StartYear<@StartYear OR (StartYear=@StartYear AND StartMonth<=@StartMonth)) " _
+                        & "AND EmployeeNo=@EmployeeNo AND LoanItemNo=@LoanItemNo and LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
 
         Cmd.CommandType = CommandType.Text
         Cmd.Connection = Conn()
         Cmd.Parameters.AddWithValue("@StartMonth", cCurrentMonth)
         Cmd.Parameters.AddWithValue("@StartYear", cCurrentYear)
         Cmd.Parameters.AddWithValue("@EmployeeNo", EmployeeNum)
+        Cmd.Parameters.AddWithValue("@LoanItemNo", LoanItemNo)
 
         Rs = Cmd.ExecuteReader
         If Rs.HasRows = True Then
@@ -56,8 +57,9 @@ Partial Public Class frmProcessPayroll
                     End If
                 End If
             End While
-            Conn.Close()
         End If
+        Rs.Close()
+        Cmd.Connection.Close()
 
     End Sub
 
@@ -85,7 +87,7 @@ Partial Public Class frmProcessPayroll
 
         ' OverrideViewer.csv must exist in the working directory. Its parsed lines are copied
         ' ahead of the grid output.
-        Dim MyTextFieldParser As New Microsoft.VisualBasic.FileIO.TextFieldParser("OverrideViewer.csv")
+        Using MyTextFieldParser As New Microsoft.VisualBasic.FileIO.TextFieldParser("OverrideViewer.csv")
         MyTextFieldParser.TextFieldType = FieldType.Delimited
         MyTextFieldParser.Delimiters = New String() {","}
 
@@ -101,16 +103,21 @@ Partial Public Class frmProcessPayroll
                 theFields = MyTextFieldParser.ReadFields()
                 mixedArray = theFields
 
-                ' Fields are rejoined with plain commas and no quotes.
+                ' Fields are rejoined with commas, and a field holding a comma, quote or line
+                ' break is enclosed in quotes.
+                For i As Integer = 0 To mixedArray.Length - 1
+                    mixedArray(i) = QuoteCsvField(mixedArray(i))
+                Next
                 MySt.AppendLine(String.Join(seperator, mixedArray))
 
             Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                 ' A malformed line is reported and skipped, and reading continues with the next
                 ' line.
                 MsgBox(ex.Message)
-                Debugger.Break()
+                If Debugger.IsAttached Then Debugger.Break()
             End Try
         End While
+        End Using
 
         'Start Exportng
         MySt.AppendLine("")
@@ -158,6 +165,13 @@ Partial Public Class frmProcessPayroll
         End Try
     End Sub
 
+    Private Function QuoteCsvField(ByVal field As String) As String
+        If field.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & field.Replace("""", """""") & """"
+        End If
+        Return field
+    End Function
+
     Private Sub IsFileOpen(ByVal [file] As FileInfo)
         Dim stream As FileStream = Nothing
 
@@ -193,7 +207,11 @@ Partial Public Class frmProcessPayroll
     End Sub
 
     Private Sub btnExportToCsv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportToCsv.Click
-        Export(dgvDeductions)
+        Try
+            Export(dgvDeductions)
+        Catch ex As FileNotFoundException
+            MsgBox(ex.Message)
+        End Try
     End Sub
 #End Region
 
