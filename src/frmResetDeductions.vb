@@ -16,7 +16,7 @@ Public Class frmResetDeductions
             cmdString(SQLText)
             cmd.CommandType = CommandType.Text
             cmd.Connection = Conn()
-            dr = cmd.ExecuteReader
+            dr = cmd.ExecuteReader(CommandBehavior.CloseConnection)
             If dr.HasRows Then
                 Do While dr.Read = True
                     NewStatutoryDeductions(dr)
@@ -27,6 +27,8 @@ Public Class frmResetDeductions
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
         End Try
     End Sub
 
@@ -62,7 +64,8 @@ Public Class frmResetDeductions
         sql.Parameters.AddWithValue("@IsStatutory", IsStatutory)
         sql.Parameters.AddWithValue("@IsPreTax", IsPreTax)
 
-        dr_StatutoryDeductions = sql.ExecuteReader
+        dr_StatutoryDeductions = sql.ExecuteReader(CommandBehavior.CloseConnection)
+        Try
         If dr_StatutoryDeductions.HasRows = True Then
             Do While dr_StatutoryDeductions.Read = True
                 Dim n As Integer = dgv.Rows.Add()
@@ -86,6 +89,9 @@ Public Class frmResetDeductions
             Conn.Close()
         Else
         End If
+        Finally
+            dr_StatutoryDeductions.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Employee columns are read from the reader's current record, so that reader must still be
