@@ -30,10 +30,11 @@ Public Class frmSearchEmployee
                 dgvSearchEmp.Rows(myIndex).Cells(1).Value = dr.Item(1).ToString()
                 dgvSearchEmp.Rows(myIndex).Cells(2).Value = dr("Names").ToString()
             Loop
-            Conn.Close()
         Else
             dgvSearchEmp.Rows.Clear()
         End If
+        dr.Close()
+        Cmd.Connection.Close()
     End Sub
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
@@ -146,10 +147,11 @@ Public Class frmSearchEmployee
                 ' matching.
                 dgv.Rows(myIndex).Cells(2).Value = _FirstName & " " & _MiddleName & " " & _LastName
             Loop
-            Conn.Close()
         Else
             dgv.Rows.Clear()
         End If
+        dr.Close()
+        XCmd.Connection.Close()
         ' Leaves no row preselected, so the CurrentRow check in btnSelect_Click blocks selection
         ' until the user picks a row.
         dgv.CurrentCell = Nothing
