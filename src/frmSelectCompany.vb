@@ -3,8 +3,8 @@ Public Class frmSelectCompany
 
 
       Private Sub frmSelectCompany_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-            ' The worker fills ListBox1 and sets buttons from its own thread; with this check off,
-            ' those calls do not throw.
+            ' The worker hands the fill of ListBox1 and the buttons to the UI thread through Invoke;
+            ' with this check off, those calls do not throw.
             Control.CheckForIllegalCrossThreadCalls = False
             frmCreateDatabase.Close()
             CompanyFileName = "companies.xml"
@@ -34,6 +34,8 @@ Public Class frmSelectCompany
                   Catch myerror As Exception
                         LinkLabel1.Visible = True
                         MsgBox("Server connection error" & vbNewLine & myerror.Message) ' If error shows the error
+                  Finally
+                        If reader IsNot Nothing Then reader.Close()
                   End Try
                   If ListBox1.Items.Count > 0 Then
                         ListBox1.SelectedIndex = 0
@@ -50,8 +52,11 @@ Public Class frmSelectCompany
             frmLogin.TopMost = True
             frmLogin.UsernameTextBox.Text = ""
             frmLogin.PasswordTextBox.Text = ""
-            ' Needs a selected item whose value converts to Integer; with no selection
-            ' SelectedValue is Nothing and ToString throws.
+            ' With no selection, or one whose value is not a company number, nothing is opened.
+            If ListBox1.SelectedValue Is Nothing OrElse Not IsNumeric(ListBox1.SelectedValue.ToString) Then
+                  MsgBox("Select a Company to Open", MsgBoxStyle.Exclamation, "Company Name")
+                  Exit Sub
+            End If
             GetCompanySettings("company", CType(ListBox1.SelectedValue.ToString, Integer), CompanyFileName)
 
             GetCompanyDetails(ListBox1.SelectedValue.ToString)
@@ -91,13 +96,17 @@ Public Class frmSelectCompany
                   ' keep their old values.
                   cmd = New SqlCommand("SELECT  Company_Id,ComLink,CurrencyID FROM  prp_Companies WHERE CompanyName=@CompanyName ", Conn)
                   cmd.Parameters.AddWithValue("@CompanyName", CurrentCompanyName)
-                  reader = cmd.ExecuteReader 'We execute the command
-                  Do While reader.Read
-                        CurrentCompanyID = CType(reader(0).ToString, Integer)
-                        DefaultCurrencyID = CType(reader(2).ToString, Integer)
+                  Try
+                        reader = cmd.ExecuteReader 'We execute the command
+                        Do While reader.Read
+                              CurrentCompanyID = CType(reader(0).ToString, Integer)
+                              DefaultCurrencyID = CType(reader(2).ToString, Integer)
 
-                  Loop
-                  Conn.Close()
+                        Loop
+                  Finally
+                        If reader IsNot Nothing Then reader.Close()
+                        cmd.Connection.Close()
+                  End Try
             Else
                   Exit Sub
             End If
@@ -187,13 +196,17 @@ Public Class frmSelectCompany
             If BackgroundWorker1.CancellationPending = True Then
                   Exit Sub
             Else
-                  ListCompanies(ListBox1, CompanyFileName, btnSelect)
+                  Me.Invoke(New MethodInvoker(AddressOf FillCompanyList))
                   BackgroundWorker1.ReportProgress(0, ListBox1)
                   ' Holds the worker one more second, so the buttons come back at least a second
                   ' after the list is filled.
                   System.Threading.Thread.Sleep(1000)
             End If
 
+      End Sub
+
+      Private Sub FillCompanyList()
+            ListCompanies(ListBox1, CompanyFileName, btnSelect)
       End Sub
 
       Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
@@ -210,7 +223,7 @@ Public Class frmSelectCompany
       End Sub
 
       Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-            frmServerDetails.CompanyCode = CInt(ListBox1.SelectedValue.ToString)
+            If ListBox1.SelectedValue IsNot Nothing Then frmServerDetails.CompanyCode = CInt(ListBox1.SelectedValue.ToString)
             frmUserAccess.Show()
       End Sub
 
