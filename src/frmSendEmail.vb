@@ -55,7 +55,7 @@ Public Class frmSendEmail
 
     End Sub
     ''' <summary>
-    ''' This sends one message to all checked recipients together, with SSL off, and also attaches
+    ''' This sends one message to all checked recipients together, with SSL as ticked in chkEnableSSl, and also attaches
     ''' each path listed in lstMessage.
     ''' </summary>
     Public Sub SendEmail()
@@ -68,7 +68,7 @@ Public Class frmSendEmail
             'add settings
             sm.Credentials = New System.Net.NetworkCredential(txtFrom.Text, txtEmailPassword.Text)
             sm.Port = CInt(txtServerPort.Text)
-            sm.EnableSsl = False
+            sm.EnableSsl = chkEnableSSl.Checked
             sm.Host = txtServerHost.Text
 
 
@@ -252,6 +252,8 @@ Public Class frmSendEmail
             msg.To.Clear()
 
         Next
+        msg.Dispose()
+        sm.Dispose()
 
     End Sub
 
@@ -330,7 +332,11 @@ Public Class frmSendEmail
                 ' send step cannot be reached without passing that check.
                 btnSendEmail.Enabled = False
                 Call CheckEmailSettings()
-                TabControl1.SelectedTab = SendStatus
+                If String.IsNullOrEmpty(txtEmailPassword.Text) Then
+                    btnSendEmail.Enabled = True
+                Else
+                    TabControl1.SelectedTab = SendStatus
+                End If
             Case 2
                 lstStatus.Items.Add("Sending your Email...")
                 Call SendEmailandDisplay()
