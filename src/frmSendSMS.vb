@@ -88,10 +88,10 @@ Public Class frmSendSMS
 
                 End If
 
-                ' The row index is passed as both the progress value and the UserState.
+                ' The row index is passed as the progress value and the row's status as the UserState.
                 ' ProgressBar1.Maximum is RowCount - 1, so with 5 rows the last index, 4, fills
                 ' the bar.
-                Me.BackgroundWorker1.ReportProgress(row.Index, row.Index)
+                Me.BackgroundWorker1.ReportProgress(row.Index, msg)
                 Threading.Thread.Sleep(1)
             End If
         Next
@@ -124,19 +124,21 @@ Public Class frmSendSMS
                     & "&responseformat=html")
 
             ' Any exception from creating the request or reading the response is caught below and
-            ' nothing is shown.
+            ' its message is shown.
             res = req.GetResponse()
             MessageBox.Show("Response: " & res.StatusDescription)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+        Finally
+            If res IsNot Nothing Then res.Close()
         End Try
     End Sub
 
     Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         ProgressBar1.Value = e.ProgressPercentage
-        ' UserState is the row index from DoWork. The column lookup by name is case-insensitive,
-        ' so "Status" finds the column named "status".
-        dgvRecepients.Rows(e.UserState).Cells("Status").Value = msg
+        ' ProgressPercentage is the row index and UserState the row's status from DoWork. The column
+        ' lookup by name is case-insensitive, so "Status" finds the column named "status".
+        dgvRecepients.Rows(e.ProgressPercentage).Cells("Status").Value = e.UserState
     End Sub
 
 
@@ -196,6 +198,7 @@ Public Class frmSendSMS
         cmd.Connection = Conn()
 
 
+        Try
         ''create a new instance of our datareader and execute a filling command
         dr = cmd.ExecuteReader()
 
@@ -220,6 +223,10 @@ Public Class frmSendSMS
             ''close our SqlConnection so that we dnt exhaust system memory
             Conn().Close()
         End If
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
+        End Try
 
     End Sub
     Private Sub txtSenderID_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -267,7 +274,7 @@ Public Class frmSendSMS
         dataStream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
-        RichTextBox1.Text = msg + vbCr + vbLf + msg
+        RichTextBox1.Text = msg + vbCr + vbLf + responseFromServer
         reader.Close()
         dataStream.Close()
         response.Close()
@@ -325,7 +332,7 @@ Public Class frmSendSMS
             reader = New StreamReader(postStream)
             ' Read the content.
             end_msg = reader.ReadToEnd()
-            RichTextBox1.Text = msg + vbCr + vbLf + msg
+            RichTextBox1.Text = msg + vbCr + vbLf + end_msg
 
             ' Clean up the streams.
             reader.Close()
@@ -416,6 +423,9 @@ Public Class frmSendSMS
             ' grid has already been cleared.
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Select a Job Post")
 
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cmd.Connection.Close()
         End Try
     End Sub
 
