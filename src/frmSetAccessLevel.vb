@@ -4,6 +4,8 @@ Imports System.Data.SqlClient
 ''' module. Every handler does nothing while IsLoading is True.
 ''' </summary>
 Public Class frmSetAccessLevel
+    Private SaveFailed As Boolean
+
     Private Sub frmSetAccessLevel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
@@ -32,6 +34,7 @@ Public Class frmSetAccessLevel
             ' second argument.
             Dim r As Integer = dgvAccessLevels.CurrentRow.Index
             Dim row As DataGridViewRow
+            SaveFailed = False
             ' Every grid row is saved, not only the changed ones, and each row makes one call to
             ' SetAccessLevels.
             For Each row In dgvAccessLevels.Rows
@@ -41,8 +44,12 @@ Public Class frmSetAccessLevel
                 End If
             Next
 
-            ' The success message is shown even if some rows failed, because SaveAccessLevels only
-            ' displays each error and returns.
+            ' SaveAccessLevels displays each error and returns. If any row failed, the success
+            ' message and the reload are skipped.
+            If SaveFailed Then
+                MsgBox("Some settings could not be saved", MsgBoxStyle.Exclamation, "Set Access Levels")
+                Return
+            End If
             If UserGrp > 0 Then
                 MsgBox("Settings Saved Successfully", MsgBoxStyle.Information, "Set Access Levels")
                 ' Reloading here replaces the CheckAllModules listing. After a save, the red rows
@@ -116,6 +123,7 @@ Public Class frmSetAccessLevel
         Try
             selcmd.ExecuteNonQuery()
         Catch ex As Exception
+            SaveFailed = True
             MsgBox(ex.Message)
         End Try
         ' The shared connection is closed after every row, whether or not the call failed.
