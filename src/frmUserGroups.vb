@@ -36,8 +36,9 @@ Public Class frmUserGroups
 
                         dltcmd.Connection = Conn()
                         dltcmd.CommandText = deleteQry
-                        dltcmd.ExecuteNonQuery()
-                        MsgBox("Usergroup Details Deleted", MsgBoxStyle.Information, "Usergroup Details")
+                        If dltcmd.ExecuteNonQuery() > 0 Then
+                            MsgBox("Usergroup Details Deleted", MsgBoxStyle.Information, "Usergroup Details")
+                        End If
                     Catch ex As Exception
                         MsgBox(ex.Message)
                     End Try
