@@ -1442,9 +1442,9 @@ Module ModFunctions
         Dim CmdChk As New SqlCommand()
         GetPayMonthLoanScheduleNoToPay = 0
         Dim RetCode4 As SqlDataReader = Nothing
-        ' The month and year are each compared on their own, as upper limits this time. The last
-        ' matching row read is returned, and 0 if there is none.
-        CmdChk.CommandText = "SELECT LoanScheduleID FROM dbo.prp_LoanSchedules WHERE StartMonth<=@PayMonth AND StartYear<=@PayYear AND EmployeeNo=@EmpID AND LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
+        ' A schedule qualifies once its start year and month are on or before the ones given. The
+        ' last matching row read is returned, and 0 if there is none.
+        CmdChk.CommandText = "SELECT LoanScheduleID FROM dbo.prp_LoanSchedules WHERE (StartYear<@PayYear OR (StartYear=@PayYear AND StartMonth<=@PayMonth)) AND EmployeeNo=@EmpID AND LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
         CmdChk.CommandType = CommandType.Text
         CmdChk.Connection = Conn()
         CmdChk.Parameters.AddWithValue("@EmpID", EmpID)

@@ -354,9 +354,8 @@ Module ModPaySlips
     Public Sub LoadLoanRepaymentAmount(ByRef dgv As DataGridView, LoanItemNo As Integer, LoanItemType As String, LoanItemName As String, EmployeeNum As Integer)
         Dim cmd As New SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader = Nothing
-        ' StartMonth and StartYear are compared to the current month and year separately, each
-        ' with <=.
-        cmd.CommandText = "SELECT * FROM dbo.prp_LoanSchedules WHERE LoanItemNo=@LoanItemNo AND StartMonth<=@StartMonth AND StartYear<=@StartYear AND EmployeeNo=@EmployeeNo and LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
+        ' A schedule is due once its start year and month are on or before the current period.
+        cmd.CommandText = "SELECT * FROM dbo.prp_LoanSchedules WHERE LoanItemNo=@LoanItemNo AND (StartYear<@StartYear OR (StartYear=@StartYear AND StartMonth<=@StartMonth)) AND EmployeeNo=@EmployeeNo and LoanIsPosted=1 AND (LoanAmt-(dbo.TotalLoanAmtPaidWithNotPosted([LoanScheduleID],0,0)))>0"
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
         cmd.Parameters.AddWithValue("@StartMonth", cCurrentMonth)

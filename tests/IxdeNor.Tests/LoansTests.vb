@@ -312,4 +312,48 @@ Public Class LoansTests
               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Pay Heads' Change Period opens January 2027; the December 2026 loan's repayment on that
+    ''' payslip is recorded against it. Change Period then goes back to December 2026.
+    ''' </summary>
+    <Fact>
+    Public Sub ALoanFromDecemberIsRepaidFromTheNextJanuarysPayslip()
+        Start.Database()
+        Dim loanNo As Integer
+        Ui.Do(Sub()
+                  Start.Login()
+                  loanNo = Loan(Employee("LN-602", "Chelimo", "Ruth"), 1200, 400, 1)
+                  Forms.MDIPayRoll.tsbPayheads.PerformClick()
+                  Forms.MDIPayRoll.ChangePeriodToolStripMenuItem.PerformClick()
+                  Forms.MDIPayRoll.Close()
+              End Sub, answer:=MsgBoxResult.Yes,
+              dialog:=Guard(Sub(f)
+                                If TypeOf f Is frmSearchEmployee Then PickEmployee(f, "LN-602") : Return
+                                If TypeOf f Is frmSelectPeriod Then
+                                    Dim period = DirectCast(f, frmSelectPeriod)
+                                    period.chkClosePeriod.Checked = False
+                                    period.cboMonth.SelectedValue = 1
+                                    period.txtYear.Text = "2027"
+                                    period.btnOk.PerformClick()
+                                    Return
+                                End If
+                                If TypeOf f Is frmChangePeriod Then
+                                    Dim change = DirectCast(f, frmChangePeriod)
+                                    change.cboPeriod.SelectedValue = 1
+                                    change.btnOk.PerformClick()
+                                    Return
+                                End If
+                                Dim p = DirectCast(f, frmProcessPayroll)
+                                p.btnChange.PerformClick()
+                                p.btnSearch.PerformClick()
+                                p.txtLoadLoan.PerformClick()
+                                p.txtOvertime.Text = "0" ' other income, typed by the user
+                                p.btnSave.PerformClick()
+                                p.Close()
+                            End Sub))
+        Check()
+        Assert.Equal({"400.00"}, Start.Query("SELECT AmtPaid FROM prp_LoanScheduleDetails WHERE ScheduleNo=@p0 AND PayMonth=1 AND PayYear=2027", loanNo).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        Assert.Equal({"12", "2026"}, Start.Query("SELECT Pmonth, PYear FROM prp_PayRollPeriod WHERE IsActive=1").Rows(0).ItemArray.Select(Function(v) v.ToString()))
+    End Sub
+
 End Class
