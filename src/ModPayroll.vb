@@ -675,9 +675,7 @@ Module ModPayRoll
         LoanScheduleCmd.Parameters.AddWithValue("@StartMonth", StartMonth)
         LoanScheduleCmd.Parameters.AddWithValue("@StartYear", StartYear)
         LoanScheduleCmd.Parameters.AddWithValue("@TotalPeriods", 0)
-        ' This is the same number as CompanyLoanID, but it is written separately. Changing one
-        ' does not change the other.
-        LoanScheduleCmd.Parameters.AddWithValue("@LoanItemNo", 12)
+        LoanScheduleCmd.Parameters.AddWithValue("@LoanItemNo", CompanyLoanID)
         LoanScheduleCmd.Parameters.AddWithValue("@IsPreTax", 0)
 
         Try
