@@ -3075,11 +3075,12 @@ Module ModFunctions
         cbo.SelectedValue = 0
         IsLoading = False
     End Sub
-    Public Function CheckPayVariableExists(ByVal TblName As String, ByVal EmpFld As String, ByVal EmployeeNums As Integer, ByVal PayMonth As Integer, ByVal PayYear As Integer) As Boolean
+    Public Function CheckPayVariableExists(ByVal TblName As String, ByVal EmpFld As String, ByVal EmployeeNums As Integer, ByVal PayMonth As Integer, ByVal PayYear As Integer, Optional ByVal DeductNum As Integer = 0) As Boolean
         Dim CheckDefinedDeductionExists As Boolean = False
         ' The table and employee column names go into the SQL text. The table must also have
-        ' PayMonth and PayYear columns.
+        ' PayMonth and PayYear columns, and DeductNum when a deduction is given.
         Dim SQLText As String = "SELECT COUNT(*) FROM " & TblName & " WHERE " & EmpFld & "=@EmployeeNo AND PayMonth=@PayMonth AND PayYear=@PayYear"
+        If DeductNum > 0 Then SQLText &= " AND DeductNum=@DeductNum"
         Dim RetCode As SqlDataReader = Nothing
         Dim SumValue2 As Double
         Dim cmd As New SqlClient.SqlCommand(SQLText, Conn)
@@ -3087,6 +3088,7 @@ Module ModFunctions
         cmd.Parameters.AddWithValue("@EmployeeNo", EmployeeNums)
         cmd.Parameters.AddWithValue("@PayMonth", PayMonth)
         cmd.Parameters.AddWithValue("@PayYear", PayYear)
+        cmd.Parameters.AddWithValue("@DeductNum", DeductNum)
         Try
             RetCode = cmd.ExecuteReader
             ' COUNT(*) always gives one row; True means at least one matching record for that

@@ -136,7 +136,7 @@ Public Class frmPayVariables
     End Sub
     Public Sub AddEmployeeOnDemandDeductions(ByVal EmployeeNums As Integer)
         ' The existence check receives employee, month, year and the selected deduction.
-        If Not OnDemandDeductionExists(EmployeeNums, cboMonth.SelectedValue, cboYear.SelectedValue, cboDeductions.SelectedValue) Then
+        If Not CheckPayVariableExists("prp_OnDemandDeductions", "EmpNo", EmployeeNums, cboMonth.SelectedValue, cboYear.SelectedValue, cboDeductions.SelectedValue) Then
             Dim sSQL As String
             Dim comm As SqlCommand
             Dim dr As SqlDataReader = Nothing
@@ -171,19 +171,6 @@ Public Class frmPayVariables
             MsgBox("Employee Pay Variable Already Exists", MsgBoxStyle.Critical, "Pay Variables Error")
         End If
     End Sub
-    Private Function OnDemandDeductionExists(ByVal EmpNo As Integer, ByVal PayMonth As Integer, ByVal PayYear As Integer, ByVal DeductNum As Integer) As Boolean
-        Dim comm As New SqlCommand("SELECT COUNT(*) FROM prp_OnDemandDeductions WHERE EmpNo=@EmpNo AND PayMonth=@PayMonth AND PayYear=@PayYear AND DeductNum=@DeductNum", Conn())
-        comm.CommandType = CommandType.Text
-        comm.Parameters.AddWithValue("@EmpNo", EmpNo)
-        comm.Parameters.AddWithValue("@PayMonth", PayMonth)
-        comm.Parameters.AddWithValue("@PayYear", PayYear)
-        comm.Parameters.AddWithValue("@DeductNum", DeductNum)
-        Try
-            Return CInt(comm.ExecuteScalar()) > 0
-        Finally
-            comm.Connection.Close()
-        End Try
-    End Function
     Public Sub GetEmployeeOnDemandDeductions(ByRef dgv As DataGridView, ByVal PayMonth As Integer, ByVal PayYear As Integer, ByVal DeductNum As Integer)
         Dim comm0 As SqlCommand
         Dim dr As SqlDataReader = Nothing
