@@ -107,7 +107,7 @@ Module ModFunctions
             cmd.Parameters.AddWithValue("@Ref", Ref)
             Try
                 RetCode = cmd.ExecuteReader()
-                cStockId = 0
+                ModFunctions.cStockId = 0
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message)
             End Try
@@ -324,7 +324,7 @@ Module ModFunctions
     End Function
     ''' <summary>
     ''' The loop condition calls GetScheduleOverPay with NextAmt. Inside the loop the procedure runs
-    ''' a second time, with TransactAmount. NextAmt is then taken from the second column of the last
+    ''' a second time, with NextAmt too. NextAmt is then taken from the second column of the last
     ''' row of that inner result. The loop ends only when the procedure returns zero or less for the
     ''' current NextAmt. Each row read shows a message box, and a final box reports the closing
     ''' NextAmt.
@@ -340,7 +340,7 @@ Module ModFunctions
             cmd2.CommandType = CommandType.StoredProcedure
             cmd2.CommandTimeout = 100000
             cmd2.Parameters.AddWithValue("@LoanNo", LoanNo)
-            cmd2.Parameters.AddWithValue("@TransactAmount", TransactAmount)
+            cmd2.Parameters.AddWithValue("@TransactAmount", NextAmt)
             drSchm2 = cmd2.ExecuteReader
 
             While drSchm2.Read
@@ -626,7 +626,7 @@ Module ModFunctions
                 StockBal = RetCode.Item(0).ToString
             End While
         Catch ex As Exception
-
+            Throw
         End Try
         Conn.Close()
         Return StockBal
@@ -2387,7 +2387,7 @@ Module ModFunctions
     Public Sub ListBankBranchesNew(ByRef BankID As Integer, ByRef cbo As System.Windows.Forms.ComboBox)
         'Populate Bank Branches
         IsLoading = True
-        Dim scmd As New SqlCommand("SELECT BranchID, (BranchCode + ' - ' + BranchName) as BranchName FROM dbo.prp_Banks INNER JOIN dbo.prp_BankBranches ON dbo.prp_Banks.Id = dbo.prp_BankBranches.BankID", Conn)
+        Dim scmd As New SqlCommand("SELECT BranchID, (BranchCode + ' - ' + BranchName) as BranchName FROM dbo.prp_Banks INNER JOIN dbo.prp_BankBranches ON dbo.prp_Banks.Id = dbo.prp_BankBranches.BankID WHERE dbo.prp_BankBranches.BankID=@BankID", Conn)
         scmd.CommandType = CommandType.Text
         Dim sdatasetcommand As New SqlDataAdapter
         Dim sdatatable As New DataTable
