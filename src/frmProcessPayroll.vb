@@ -87,6 +87,8 @@ Partial Public Class frmProcessPayroll
 
         If CurrentEmployeeID > 0 Then
         End If
+        ' Text that is not a number yet, such as "5a" or ".", changes nothing until it is one.
+        If txtBasicPay.Text <> "" AndAlso Not IsNumeric(txtBasicPay.Text) Then Exit Sub
         NSSFAmt = 0
         VoluntaryNSSFAmt = GetEmpVoluntaryNSSF(CurrentEmployeeID)
         Dim WorkingPretaxtDeduct As Decimal = 0
@@ -101,7 +103,6 @@ Partial Public Class frmProcessPayroll
             If WorkingPretaxtDeduct > UpperLimitPension Then
                 WorkingPretaxtDeduct = UpperLimitPension
             End If
-            MsgBox("BasicPay:" & txtTotalEarnings.Text & " TaxablePay:" & txtTaxablePay.Text & " TotalPAYE:" & CalculatePAYE(txtTaxablePay.Text, txtPersonalRelief.Text) & " TotalDeductions:" & WorkingPretaxtDeduct, MsgBoxStyle.OkOnly)
             ' Taxable pay must be set before LoadPAYE and txtTotalPAYE, because both compute PAYE
             ' from this text box.
             txtTaxablePay.Text = FormatNumber(CDbl(txtTotalEarnings.Text) - CDbl(WorkingPretaxtDeduct), 2)
@@ -109,7 +110,6 @@ Partial Public Class frmProcessPayroll
             txtTotalPAYE.Text = FormatNumber(CalculatePAYE(CDbl(txtTaxablePay.Text), CDbl(txtPersonalRelief.Text)), 2)
             LoadNHIF((CDec(txtBasicPay.Text)))
             LoadNSSF(CDec(txtBasicPay.Text), VoluntaryNSSFAmt)
-            MsgBox("BasicPay:" & txtTotalEarnings.Text & " TaxablePay:" & txtTaxablePay.Text & " TotalPAYE:" & CalculatePAYE(txtTaxablePay.Text, txtPersonalRelief.Text) & " TotalDeductions:" & WorkingPretaxtDeduct, MsgBoxStyle.OkOnly)
             ' A False result loads the non-statutory deductions saved on the payslip for this
             ' period. A True result loads the employee's monthly deductions.
             If Not CheckPayroll(CurrentEmployeeID, cCurrentMonth, cCurrentYear) Then
@@ -319,9 +319,9 @@ Partial Public Class frmProcessPayroll
                 dgvDeductions.Rows(n).Cells("VoluntaryAmt").Value = 0
                 Call PopulatedgvDeductions(n, 2, "Statutory", "NHIF", CDec(drX.Item(0).ToString), 0, 0)
             Loop
-            Conn.Close()
 
         End If
+        cmdX.Connection.Close()
     End Sub
     Sub LoadNSSF(ByVal BasicPayment As Decimal, ByVal VoluntaryNSSF As Decimal)
 

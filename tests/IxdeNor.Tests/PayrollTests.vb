@@ -291,6 +291,10 @@ Public Class PayrollTests
                       Assert.Equal("Pay Test PH100", p.txtEmpName.Text)
                       Assert.Equal({"PAYE 7939.95 0", "NHIF 1,200.00 0", "NSSF 1,080.00 200"}, Rows(p.dgvDeductions, "DeductName", "DeductAmt", "VoluntaryAmt"))
                       Assert.Equal({"48720", "7,939.95"}, {p.txtTaxablePay.Text, p.txtTotalPAYE.Text})
+                      ' A letter typed into the basic pay box changes nothing until it is a number again.
+                      p.txtBasicPay.Text = "50000x"
+                      Assert.Equal({"48720", "7,939.95"}, {p.txtTaxablePay.Text, p.txtTotalPAYE.Text})
+                      p.txtBasicPay.Text = "50000"
                       p.btnAddDeduction.PerformClick()
                       p.dgvNonStatutoryDeducts.Rows(0).Cells("DeductAmount").Value = "2000"
                       ' Two days absent: 50,000 / 31 x 2 = 3,225.81, pre-tax, so PAYE falls by 30%.
@@ -312,6 +316,8 @@ Public Class PayrollTests
                       days.btnSelect.PerformClick()
                   End Sub)
         Assert.Contains("Record Saved Successfully", Ui.Messages)
+        ' Working out the pay shows no box of its own figures.
+        Assert.DoesNotContain(Ui.Messages, Function(m) m.StartsWith("BasicPay:"))
         Dim slip = Start.Query("SELECT PaySlipsID FROM prp_Emp_PaySlips WHERE EMPNO=@p0", id).Rows(0)(0)
         Assert.Equal({"12 2026 50000.00 4505.81 45494.19 6972.21 2"},
                      Rows("SELECT PayMonth, PayYear, BasicPay, Pension, TaxablePay, PAYE, PaySlipDaysAbsent FROM prp_Emp_PaySlips WHERE PaySlipsID=@p0", slip))
