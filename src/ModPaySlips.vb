@@ -202,7 +202,7 @@ Module ModPaySlips
         SQLText = "SELECT SUM(DeductAmt) AS DeductAmt FROM dbo.prp_Emp_MonthlyDeduct INNER JOIN dbo.prp_CompanyDeducts ON dbo.prp_CompanyDeducts.CompanyDeductsID = dbo.prp_Emp_MonthlyDeduct.CompanyDeductID WHERE IsStatutory = 0 AND IsPreTax=1 AND EmpID = @EmpNo"
         ' Only this second query text runs. It keeps active, non-loan rows with a positive
         ' configured amount.
-        SQLText = "SELECT CompanyDeductName, (CompanyDeductAmt) AS DeductAmt FROM prp_CompanyDeducts where dbo.prp_CompanyDeducts.IsStatutory = 1 AND IsActive=1 and IsLoan=0 and CompanyDeductAmt>0 and IsPreTax=@IsPreTax"
+        SQLText = "SELECT CompanyDeductName, (CompanyDeductAmt) AS DeductAmt FROM prp_CompanyDeducts where dbo.prp_CompanyDeducts.IsStatutory = 0 AND IsActive=1 and IsLoan=0 and CompanyDeductAmt>0 and IsPreTax=@IsPreTax"
         cmdString(SQLText)
         cmd.CommandType = CommandType.Text
         cmd.Connection = Conn()
@@ -213,12 +213,11 @@ Module ModPaySlips
                 If String.IsNullOrEmpty(dr.Item("DeductAmt").ToString) Then
                     TotalNonStatutoryDeducts = 0
                 ElseIf dr.Item("CompanyDeductName").ToString = "NHIF" Then
-                    TotalNonStatutoryDeducts = CInt(TotalNHIF(BasicPayment))
+                    TotalNonStatutoryDeducts += CInt(TotalNHIF(BasicPayment))
                 ElseIf dr.Item("CompanyDeductName").ToString = "NSSF" Then
-                    TotalNonStatutoryDeducts = CInt(ModPayRoll.CalculateEmployeeNSSF(BasicPayment, 1))
+                    TotalNonStatutoryDeducts += CInt(ModPayRoll.CalculateEmployeeNSSF(BasicPayment, 1))
                 Else
-                    MsgBox(dr.Item("CompanyDeductName").ToString)
-                    TotalNonStatutoryDeducts = CInt(dr.Item("DeductAmt").ToString)
+                    TotalNonStatutoryDeducts += CInt(dr.Item("DeductAmt").ToString)
                 End If
             End While
             Conn.Close()
