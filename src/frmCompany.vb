@@ -116,6 +116,8 @@ Public Class frmCompany
             Dim sq As String = ""
             While dr.Read
                 sqa = dr(0).ToString
+                ' A new company is the one later saves and the logo go to.
+                If AddCompany Then CurrentCompanyID = dr("CompanyID")
             End While
 
             MsgBox("Details Saved Successfully", MsgBoxStyle.Information)
