@@ -208,7 +208,7 @@ Public Class frmSendEmail
             'add attachments
 
             For i = 0 To lstMessage.Items.Count - 1
-                StrAttach = StrAttach & lstMessage.Items(i) & "<br>"
+                msg.Attachments.Add(New Net.Mail.Attachment(lstMessage.Items(i)))
             Next
 
         End If
