@@ -341,10 +341,8 @@ Module ModReports
             FrmReportViewer.WindowState = FormWindowState.Maximized
             FrmReportViewer.Show()
         Else
-            ' A new PrinterSettings names the system default printer, so this method ignores
-            ' PrintOption as a printer name and any value other than "Print on Screen" prints to
-            ' the default printer.
-            myReportdocument.PrintOptions.PrinterName = pd.PrinterName
+            ' Any value other than "Print on Screen" is the name of the printer to print to.
+            myReportdocument.PrintOptions.PrinterName = PrintOption
             myReportdocument.PrintToPrinter(1, True, 1, 1)
             myReportdocument.Close()
         End If
