@@ -208,6 +208,7 @@ Partial Class frmEmployees
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.lstvEmployees)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
         Me.Name = "frmEmployees"
         Me.Padding = New System.Windows.Forms.Padding(0, 0, 0, 100)
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual

@@ -187,7 +187,7 @@ Public Class EmployeesTests
     Public Sub PersonalDetailsOpensTheSelectedEmployeeForEditing()
         Start.Database()
         Dim shown As String = Nothing
-        Dim offered As Boolean
+        Dim offered, refreshed As Boolean
         Ui.Do(Sub()
                   Start.Login()
                   Start.Query("INSERT INTO prp_employees (EmployeeNo, FirstName, MiddleName, Gender, PayMode) VALUES ('P-301', 'MUTUA', 'GRACE', 2, 3)")
@@ -198,6 +198,10 @@ Public Class EmployeesTests
               dialog:=Sub(f)
                           If TypeOf f Is frmEmployees Then
                               Dim list = DirectCast(f, frmEmployees).lstvEmployees
+                              ' F5 pressed on the list lists an employee added since it opened.
+                              Start.Query("INSERT INTO prp_employees (EmployeeNo, FirstName, MiddleName, Gender, PayMode) VALUES ('P-302', 'WANJIKU', 'ANN', 2, 3)")
+                              GetType(Control).GetMethod("ProcessKeyMessage", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {Message.Create(list.Handle, &H100, New IntPtr(Keys.F5), IntPtr.Zero)})
+                              refreshed = list.Items.Cast(Of ListViewItem).Any(Function(i) i.SubItems(1).Text = "P-302")
                               list.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "P-301").Selected = True
                               DirectCast(f, frmEmployees).btnEdit.PerformClick()
                           Else
@@ -207,6 +211,7 @@ Public Class EmployeesTests
                           f.Close()
                       End Sub)
         Assert.True(offered)
+        Assert.True(refreshed)
         Assert.Equal("P-301 MUTUA GRACE Female Cheque", shown)
     End Sub
 
