@@ -19,7 +19,7 @@ Public Class frmImports
     Dim TotalErrors As Integer = 0
 
     Private Sub btnbrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnbrowse.Click
-        If txtSheetNo.Text >= 0 Then
+        If IsNumeric(txtSheetNo.Text) AndAlso txtSheetNo.Text >= 0 Then
             Try
                 ExcelColumnsNo = 0
                 OpenFileDialog1.Filter = "Excel Worksheets|*.xls"
@@ -92,7 +92,7 @@ Public Class frmImports
                 MsgBox("No File Selected")
                 Exit Sub
             End If
-            Dim stream As System.IO.FileStream = System.IO.File.Open(filepath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Using stream As System.IO.FileStream = System.IO.File.Open(filepath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Dim excelReader As Excel.IExcelDataReader
             Dim extension As String = Path.GetExtension(filepath).ToString.ToLower()
             Dim CurrentTabName As String
@@ -121,6 +121,7 @@ Public Class frmImports
                 End If
                 excelReader.Close()
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -377,10 +378,10 @@ Public Class frmImports
 
     ''' <summary>
     ''' Each keystroke reopens the workbook, so typing 12 loads sheet 1 and then sheet 12. Clearing
-    ''' either box empties the current grid instead.
+    ''' either box, or a sheet number that is not a number, empties the current grid instead.
     ''' </summary>
     Private Sub txtSheetNo_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSheetNo.TextChanged
-        If Not String.IsNullOrEmpty(txtSheetNo.Text) And Not String.IsNullOrEmpty(txtExcelFile.Text) Then
+        If IsNumeric(txtSheetNo.Text) And Not String.IsNullOrEmpty(txtExcelFile.Text) Then
             OpenFile(txtExcelFile.Text, txtSheetNo.Text)
         Else
             Dim CurrentTabName As String

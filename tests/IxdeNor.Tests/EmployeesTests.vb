@@ -379,6 +379,41 @@ Public Class EmployeesTests
         Assert.Equal(0, Start.Query("SELECT Id FROM prp_employees WHERE EmployeeNo IN ('I-801', 'I-802')").Rows.Count)
     End Sub
 
+    ''' <summary>
+    ''' File > Import: Browse with the sheet number cleared asks for one; a sheet too short for the
+    ''' checks is reported and left closed; a letter typed as the sheet number empties the grid.
+    ''' </summary>
+    <Fact>
+    Public Sub ASheetNumberThatIsNotANumberIsRefusedAndASheetThatFailsItsChecksIsLeftClosed()
+        Start.Database()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "ixdenor-import-short.xls")
+        Dim app As New Excel.Application
+        app.Workbooks.Add()
+        Dim sheet As Excel.Worksheet = app.ActiveWorkbook.Sheets(1)
+        sheet.Cells(1, 1) = "Emp No"
+        sheet.Cells(2, 1) = "S-901"
+        app.ActiveWorkbook.SaveAs(path, Excel.XlFileFormat.xlExcel8)
+        Ui.Do(Sub()
+                  Start.Login()
+                  Forms.MDIPayRoll.ImportToolStripMenuItem.PerformClick()
+              End Sub)
+        Ui.Do(Sub() Forms.frmImports.txtSheetNo.Text = "")
+        Ui.Do(Sub() Forms.frmImports.btnbrowse.PerformClick())
+        Assert.Equal({"Select Sheet No. to Import"}, Ui.Messages)
+        Ui.Do(Sub() Forms.frmImports.txtSheetNo.Text = "0")
+        Ui.Do(Sub() Forms.frmImports.btnbrowse.PerformClick(), dialog:=Sub(f) ChooseFile(f, path))
+        Assert.Single(Ui.Messages)
+        Using IO.File.Open(path, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+        End Using
+        Ui.Do(Sub()
+                  Assert.NotEqual(0, Forms.frmImports.dgvImportEmployees.Rows.Count)
+                  Forms.frmImports.txtSheetNo.Text = "x"
+                  Assert.Equal(0, Forms.frmImports.dgvImportEmployees.Rows.Count)
+                  Forms.frmImports.btncancel.PerformClick()
+                  Forms.MDIPayRoll.Close()
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub ViewEmployeesListsTheActiveEmployeesAndPrintsThem()
         Start.Database()
