@@ -95,9 +95,9 @@ Public Class frmBankBranches
 
             End While
 
-            Conn.Close()
         Else
         End If
+        sqlcmd.Connection.Close()
 
     End Sub
 
