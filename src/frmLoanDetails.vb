@@ -282,7 +282,7 @@ Public Class frmLoanDetails
                 Else
                     ' Existing breakdown rows for this employee and loan are deleted first, then
                     ' each grid row is written again. Rows with a blank or non-positive amount are
-                    ' not written back.
+                    ' not written back. A row that fails to save ends the save with the form open.
                     DeleteLoanScheduleBreakdown(EmpIDs, LoanNo)
                     For Each itemRow As DataGridViewRow In Me.dgvSchedules.Rows
                         If CStr(itemRow.Cells("AmountRequired").Value) <> "" Then
@@ -290,7 +290,7 @@ Public Class frmLoanDetails
                             ' With LoanNo or EmpIDs at 0 the delete above still runs but nothing
                             ' is inserted.
                             If itemRow.Cells("AmountRequired").Value > 0 And LoanNo > 0 And EmpIDs > 0 Then
-                                UpdateLoanScheduleBreakdown(EmpIDs, LoanNo, itemRow)
+                                If Not UpdateLoanScheduleBreakdown(EmpIDs, LoanNo, itemRow) Then Exit Sub
                             End If
                         End If
                     Next
@@ -308,7 +308,7 @@ Public Class frmLoanDetails
         End If
     End Sub
 
-    Public Sub UpdateLoanScheduleBreakdown(ByVal EmpNum As Integer, ByVal LoanScheduleNo As Integer, ByVal rowItem As DataGridViewRow)
+    Public Function UpdateLoanScheduleBreakdown(ByVal EmpNum As Integer, ByVal LoanScheduleNo As Integer, ByVal rowItem As DataGridViewRow) As Boolean
         Dim cmd As New SqlClient.SqlCommand()
         Dim Drs As New SqlClient.SqlCommand()
         Dim dr As SqlClient.SqlDataReader = Nothing
@@ -329,8 +329,10 @@ Public Class frmLoanDetails
             dr = cmd.ExecuteReader
         Catch ex As System.Exception
             MsgBox(vbNullString + ex.Message)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     Public Sub DeleteLoanScheduleBreakdown(ByVal EmpNum As Integer, ByVal LoanScheduleNo As Integer)
         Dim cmd As New SqlClient.SqlCommand()
@@ -356,7 +358,7 @@ Public Class frmLoanDetails
     End Sub
 
     Public Sub ScheduleBreakDown(ByRef dgv As DataGridView)
-        Dim count As Integer
+        Dim count As Decimal
         Dim count2 As Integer
         Dim count3 As Integer = 0
         Dim txtTotalAmtVal As Decimal
@@ -405,10 +407,9 @@ Public Class frmLoanDetails
                     computedPayAmount = txtMonthlyAmtVal
                 End If
             End If
-            ' count is the running sum of planned monthly amounts, rounded to a whole number by
-            ' Convert.ToInt32 at each step. It advances by the planned amount even in months where
-            ' a different sum was actually deducted.
-            count = Convert.ToInt32(Decimal.Add(CDec(count), txtMonthlyAmtVal))
+            ' count is the running sum of planned monthly amounts. It advances by the planned amount
+            ' even in months where a different sum was actually deducted.
+            count = Decimal.Add(CDec(count), txtMonthlyAmtVal)
             If AmountAlreadyDeducted > 0 Then
                 ' Balance drops only by real deductions, and months without one carry the previous
                 ' balance forward. The Balance column is hidden.
